@@ -1,0 +1,71 @@
+Namespace Forms
+    Partial Class DemoProjectWizardForm
+        Inherits LORVAVEX.MINETRA.WinForms.eBookGeneralRibbonForm
+
+        Friend WithEvents WizardControl1 As DevExpress.XtraWizard.WizardControl
+        Friend WithEvents WelcomeWizardPage1 As DevExpress.XtraWizard.WelcomeWizardPage
+        Friend WithEvents WizardPageProyectosBase As DevExpress.XtraWizard.WizardPage
+        Friend WithEvents CompletionWizardPage1 As DevExpress.XtraWizard.CompletionWizardPage
+        Friend WithEvents WizardPageDemo As DevExpress.XtraWizard.WizardPage
+        Friend WithEvents TextEditContraseñaBase As DevExpress.XtraEditors.TextEdit
+        Friend WithEvents TextEditUsuarioBase As DevExpress.XtraEditors.TextEdit
+        Friend WithEvents TextEditServidorBase As DevExpress.XtraEditors.TextEdit
+        Friend WithEvents TextEditDirBackupP As DevExpress.XtraEditors.TextEdit
+        Friend WithEvents TextEditDirBackupS As DevExpress.XtraEditors.TextEdit
+        Friend WithEvents TextEditDirBackupE As DevExpress.XtraEditors.TextEdit
+        Friend WithEvents TextEditDirMinetraBase As DevExpress.XtraEditors.TextEdit
+        Friend WithEvents GroupControl1 As DevExpress.XtraEditors.GroupControl
+        Friend WithEvents LayoutControl3 As DevExpress.XtraLayout.LayoutControl
+        Friend WithEvents DateEditFHA_Vencimiento As DevExpress.XtraEditors.DateEdit
+        Friend WithEvents DateEditFHA_Creacion As DevExpress.XtraEditors.DateEdit
+        Friend WithEvents TextEditRutaMinetra As DevExpress.XtraEditors.TextEdit
+        Friend WithEvents TextEditCodSeg As DevExpress.XtraEditors.TextEdit
+        Friend WithEvents TextEditLicencia As DevExpress.XtraEditors.TextEdit
+        Friend WithEvents TextEditPasswordDemo As DevExpress.XtraEditors.TextEdit
+        Friend WithEvents TextEditUsuario_Demo As DevExpress.XtraEditors.TextEdit
+        Friend WithEvents TextEditServidorDemo As DevExpress.XtraEditors.TextEdit
+        Friend WithEvents TextEditNewNPass As DevExpress.XtraEditors.TextEdit
+        Friend WithEvents TextEditNewNConf As DevExpress.XtraEditors.TextEdit
+        Friend WithEvents TextEditNewNeBook As DevExpress.XtraEditors.TextEdit
+        Friend WithEvents TextEditCorreo As DevExpress.XtraEditors.TextEdit
+        Friend WithEvents TextEditCveProyecto As DevExpress.XtraEditors.TextEdit
+        Friend WithEvents TextEditNombreProyDemo As DevExpress.XtraEditors.TextEdit
+        Friend WithEvents LayoutControlGroup3 As DevExpress.XtraLayout.LayoutControlGroup
+        Friend WithEvents LayoutControlItem11 As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents LayoutControlItem12 As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents LayoutControlItem13 As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents LayoutControlItem22 As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents EmptySpaceItem5 As DevExpress.XtraLayout.EmptySpaceItem
+        Friend WithEvents TextEditIdProject As DevExpress.XtraEditors.TextEdit
+        Friend WithEvents NavBarControl1 As DevExpress.XtraNavBar.NavBarControl
+        Friend WithEvents NavBarGroup1 As DevExpress.XtraNavBar.NavBarGroup
+        Friend WithEvents NavBarGroupControlContainer1 As DevExpress.XtraNavBar.NavBarGroupControlContainer
+        Friend WithEvents LayoutControl1 As DevExpress.XtraLayout.LayoutControl
+        Friend WithEvents LayoutControlGroup1 As DevExpress.XtraLayout.LayoutControlGroup
+        Friend WithEvents LayoutControlItem8 As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents LayoutControlItem9 As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents LayoutControlItem10 As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents NavBarItem1 As DevExpress.XtraNavBar.NavBarItem
+        Friend WithEvents LayoutControlItem2 As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents LayoutControlItem17 As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents LayoutControlItem18 As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents LayoutControlItem19 As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents LayoutControlItem20 As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents MemoEditDescripcion As DevExpress.XtraEditors.MemoEdit
+        Friend WithEvents LayoutControlItem14 As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents LayoutControlItem15 As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents LayoutControlItem16 As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents TextEditproductos As DevExpress.XtraEditors.TextEdit
+        Friend WithEvents UpdateProjectsSimpleButton As DevExpress.XtraEditors.SimpleButton
+        Friend WithEvents LayoutControl4 As DevExpress.XtraLayout.LayoutControl
+        Friend WithEvents UserTextEdit As DevExpress.XtraEditors.TextEdit
+        Friend WithEvents LayoutControlGroup4 As DevExpress.XtraLayout.LayoutControlGroup
+        Friend WithEvents LayoutControlGroup5 As DevExpress.XtraLayout.LayoutControlGroup
+        Friend WithEvents LayoutControlItem24 As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents LayoutControlItem3 As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents LayoutControlGroup6 As DevExpress.XtraLayout.LayoutControlGroup
+        Friend WithEvents LayoutControlItem28 As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents TextEditNombreProcBase As DevExpress.XtraEditors.ButtonEdit
+        Friend WithEvents LayoutControlItem21 As DevExpress.XtraLayout.LayoutControlItem
+    End Class
+End Namespace
