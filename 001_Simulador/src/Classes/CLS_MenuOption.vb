@@ -203,7 +203,7 @@ Public Class CLS_MenuOption
 
     Private Sub ViewBaseProjects()
         Try
-            Dim BAL = New LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer.CLS_ProyectosBase_BAL
+            Dim BAL = New LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer.CLS_Proyectos_BaseBAL
             Dim Subset = BAL.GetOrCreateSubSetBaseProjects
 
             With New LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer.InternalBooks.CLS_SubSet
@@ -221,7 +221,7 @@ Public Class CLS_MenuOption
 
     Private Sub UpdateBaseProjects()
         Try
-            Dim BAL = New LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer.CLS_ProyectosBase_BAL
+            Dim BAL = New LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer.CLS_Proyectos_BaseBAL
 
             If BAL.UpdateBaseProjects() Then
                 MessageBox.Show("Proceso de actualización terminado correctamente.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -147,7 +147,7 @@ Partial Public Class DemoProjectWizardForm
                 Me.Cursor = Cursors.WaitCursor
 
                 Try
-                    Dim iProyectosBase_BAL As New CLS_ProyectosBase_BAL
+                    Dim iProyectosBase_BAL As New CLS_Proyectos_BaseBAL
 
                     If iProyectosBase_BAL.UpdateBaseProjects Then
                         MessageBox.Show("Proceso de actualización terminado correctamente.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -159,7 +159,7 @@ Partial Public Class DemoWizardForm
                 Cursor = Cursors.WaitCursor
                 Try
 
-                    Dim ProjectsBaseBAL As New LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer.CLS_ProyectosBase_BAL
+                    Dim ProjectsBaseBAL As New LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer.CLS_Proyectos_BaseBAL
                     If ProjectsBaseBAL.UpdateBaseProjects() Then
                         MessageBox.Show("Proceso de actualización terminado correctamente.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End If

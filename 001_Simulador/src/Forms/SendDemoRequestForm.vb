@@ -104,7 +104,7 @@ Public Class SendDemoRequestForm
             Try
                 Try
                     Me.Cursor = Cursors.WaitCursor
-                    Dim businessLayer As New CLS_ProyectosBase_BAL
+                    Dim businessLayer As New CLS_Proyectos_BaseBAL
                     Dim result As Boolean = businessLayer.UpdateBaseProjects()
 
                     If result Then

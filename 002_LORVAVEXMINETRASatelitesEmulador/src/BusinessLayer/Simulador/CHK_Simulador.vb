@@ -128,7 +128,7 @@ Namespace BusinessLayer.Simulador
             ' subconjunto de Proyectos_Base
 
 
-            Dim ProyectosBase As New CLS_ProyectosBase_BAL
+            Dim ProyectosBase As New CLS_Proyectos_BaseBAL
             ProyectosBase.GetOrCreateSubsetControlProyectosBase()
             Dim SubSetBaseProjects As CLS_SubsetInfo = ProyectosBase.GetOrCreateSubSetBaseProjects
             ' SubSetBaseProjects must not be Nothing, because its Id is read here.

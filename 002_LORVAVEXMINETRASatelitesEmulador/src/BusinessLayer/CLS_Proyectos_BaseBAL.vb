@@ -1,0 +1,58 @@
+Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects
+Imports LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer
+Imports LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.DataLayer
+Imports LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.EntityObjects
+
+Namespace BusinessLayer
+    ''' <summary>
+    ''' Business layer of the Proyectos_Base book (base projects and their products).
+    ''' </summary>
+    Public Class CLS_Proyectos_BaseBAL
+        Public Const BookName As String = CLS_Proyectos_BaseDAL.BookName
+        Public Const TemplateVersion As String = "1.0.0.0"
+        Dim Proyectos_BaseDAL As CLS_Proyectos_BaseDAL
+
+        Public Sub New()
+            Proyectos_BaseDAL = New CLS_Proyectos_BaseDAL
+        End Sub
+
+        Public Function GetBaseProjectsList() As DataTable
+            Return Proyectos_BaseDAL.GetBaseProjectsList()
+        End Function
+
+        Public Function GetEntityObject(ByVal Row As DataRow) As CLS_Proyectos_BaseInfo
+            Return Proyectos_BaseDAL.GetEntityObject(Row)
+        End Function
+
+        Public Function GetorCreateHelpBase() As Integer
+            Return Proyectos_BaseDAL.GetorCreateHelpBase()
+        End Function
+
+        Public Function GetBookStructure(ByVal AssemblyName As String) As CLS_BookStructure
+            Try
+                Dim BookInf As New CLS_BookInfo With {.Description = BookName, .Name = BookName, .IsForModule = True, .ModuleName = AssemblyName}
+                Dim fields As New CLS_Template_Field_Collection
+                fields.Add(NewField(CLS_Proyectos_BaseInfo.FieldNames.NombreProyectoB, "Nombre Proyecto Base:", "TEXTO", 500))
+                fields.Add(NewField(CLS_Proyectos_BaseInfo.FieldNames.Descripcion, "Descripción:", "TEXTO", 2000))
+                fields.Add(NewField(CLS_Proyectos_BaseInfo.FieldNames.DirectorioDlls, "Directorio Minetra Base:", "TEXTO", 2000))
+                fields.Add(NewField(CLS_Proyectos_BaseInfo.FieldNames.DB_Server, "Servidor Base:", "TEXTO", 300))
+                fields.Add(NewField(CLS_Proyectos_BaseInfo.FieldNames.DB_User, "Usuario Base:", "TEXTO", 50))
+                fields.Add(NewField(CLS_Proyectos_BaseInfo.FieldNames.DB_Ebook, "Direccion backup BD Ebook:", "TEXTO", 500))
+                fields.Add(NewField(CLS_Proyectos_BaseInfo.FieldNames.DB_Estuder, "Direccion backup Configuracion:", "TEXTO", 500))
+                fields.Add(NewField(CLS_Proyectos_BaseInfo.FieldNames.DB_Pass, "Contraseña Base:", "CLAVE", 50))
+                fields.Add(NewField(CLS_Proyectos_BaseInfo.FieldNames.DB_Password, "Direccion backup BD Password:", "TEXTO", 500))
+                fields.Add(NewField(CLS_Proyectos_BaseInfo.FieldNames.IdProject, "IdProject", "NUMERO", 0))
+                fields.Add(NewField(CLS_Proyectos_BaseDETInfo.FieldNames.Productos, "Productos", "TEXTO", 100, "D"c))
+                Dim template As New CLS_Template With {.Description = BookName, .Fields = fields, .Version = TemplateVersion}
+                Return New CLS_BookStructure(AssemblyName, BookInf, "Book para el registro de los proyectos base", template)
+            Catch ex As Exception
+                Throw New Exception(String.Format("CLS_Proyectos_BaseBAL.GetBookStructure : {0}", ex.Message), ex)
+            End Try
+        End Function
+
+        Private Shared Function NewField(ByVal FieldName As String, ByVal Description As String, ByVal FieldType As String, ByVal Length As Integer, Optional ByVal Section As Char = "E"c) As CLS_Template_Fields
+            Return New CLS_Template_Fields With {.FieldName = FieldName, .Description = Description, .FieldType = FieldType, .Length = Length,
+                .SectionType = Section, .ActualizaChecka = True, .isPassword = (FieldType = "CLAVE"), .Documentation = Description}
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,145 @@
+' Stand-in for the framework's eBook layer: book catalogue, templates, helps and the book set-up that a
+' plug-in (CLS_AssemblyStructure) asks for. Everything is kept in the system database (GLOBAL.CONFIG).
+Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer
+Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects
+
+Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.EntityObjects
+    Public Class CLS_BookInfo
+        Public Property Id As Integer
+        Public Property Name As String
+        Public Property Description As String
+        Public Property IsForModule As Boolean
+        Public Property ModuleName As String
+        Public Property HeaderTableName As String
+        Public Property DetailTableName As String
+        Public Property ActualFolio As Integer
+    End Class
+
+    ''' <summary>A help (lookup) entry over a table.</summary>
+    Public Class CLS_TabEstInfo
+        Public Property Id As Integer
+        Public Property Description As String
+        Public Property Code As String
+        Public Property Field1 As String
+        Public Property Field2 As String
+        Public Property Header1 As String
+        Public Property Header2 As String
+        Public Property TableName As String
+    End Class
+
+    Public Class CLS_Template
+        Public Property Description As String
+        Public Property Fields As CLS_Template_Field_Collection
+        Public Property Version As String
+    End Class
+
+    Public Class CLS_Template_Field_Collection
+        Inherits List(Of CLS_Template_Fields)
+    End Class
+
+    Public Class CLS_Template_Fields
+        Public Property FieldName As String
+        Public Property Description As String
+        Public Property FieldType As String = "TEXTO"
+        Public Property Letter As String
+        Public Property Length As Integer
+        Public Property BaseField As Integer
+        Public Property Coord_X As Integer
+        Public Property Coord_Y As Integer
+        Public Property TabIndex As Integer
+        Public Property Width As Integer
+        Public Property Hide As Boolean
+        Public Property isMandatory As Boolean
+        Public Property MultiLine As Boolean
+        Public Property IsEmail As Boolean
+        Public Property Read_Only As Boolean
+        Public Property isPassword As Boolean
+        Public Property DefaultValue As String
+        Public Property SectionType As Char
+        Public Property ActualizaChecka As Boolean
+        Public Property Documentation As String
+    End Class
+End Namespace
+
+Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.BusinessLayer
+    Public Class CLS_Book
+        ''' <summary>The catalogue entry of a book, or Nothing when the book does not exist.</summary>
+        Public Function GetBook(bookName As String) As CLS_BookInfo
+            Using conn = BookStore.OpenSystem()
+                Try
+                    Return BookStore.FindBook(conn, bookName)
+                Catch ex As Exception When ex.Message.StartsWith("El libro")
+                    Return Nothing
+                End Try
+            End Using
+        End Function
+
+        Public Function GetId(bookName As String) As Integer
+            Dim book = GetBook(bookName)
+            Return If(book Is Nothing, 0, book.Id)
+        End Function
+    End Class
+
+    Public Class CLS_HELP
+        ''' <summary>Help entries matching the given Id, Description, Code and TableName (those that are set).</summary>
+        Public Function FindBy(filter As CLS_TabEstInfo) As List(Of CLS_TabEstInfo)
+            Using conn = BookStore.OpenSystem()
+                Dim dt = BookStore.Query(conn, "SELECT * FROM dbHelp WHERE (@p0 = 0 OR Id = @p0) AND (@p1 IS NULL OR Description = @p1) AND (@p2 IS NULL OR Code = @p2) AND (@p3 IS NULL OR TableName = @p3) ORDER BY Id",
+                                         filter.Id, NullIfEmpty(filter.Description), NullIfEmpty(filter.Code), NullIfEmpty(filter.TableName))
+                Return dt.Rows.Cast(Of DataRow).Select(Function(r) New CLS_TabEstInfo With {.Id = CInt(r("Id")), .Description = r("Description").ToString(),
+                    .Code = r("Code").ToString(), .Field1 = r("Field1").ToString(), .Field2 = r("Field2").ToString(), .Header1 = r("Header1").ToString(),
+                    .Header2 = r("Header2").ToString(), .TableName = r("TableName").ToString()}).ToList()
+            End Using
+        End Function
+
+        ''' <summary>Inserts the entry (Id 0) or updates it; returns its Id.</summary>
+        Public Function Save(info As CLS_TabEstInfo) As Integer
+            Using conn = BookStore.OpenSystem()
+                Dim values As Object() = {info.Description, info.Code, info.Field1, info.Field2, info.Header1, info.Header2, info.TableName, info.Id}
+                If info.Id > 0 Then
+                    BookStore.Execute(conn, "UPDATE dbHelp SET Description = @p0, Code = @p1, Field1 = @p2, Field2 = @p3, Header1 = @p4, Header2 = @p5, TableName = @p6 WHERE Id = @p7", values)
+                Else
+                    BookStore.Execute(conn, "INSERT INTO dbHelp (Description, Code, Field1, Field2, Header1, Header2, TableName) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6)", values)
+                    info.Id = CInt(BookStore.Scalar(conn, "SELECT last_insert_rowid()"))
+                End If
+                Return info.Id
+            End Using
+        End Function
+
+        Private Shared Function NullIfEmpty(value As String) As Object
+            Return If(String.IsNullOrEmpty(value), Nothing, value)
+        End Function
+    End Class
+
+    ''' <summary>A book that a plug-in asks for: its catalogue entry and its template.</summary>
+    Public Class CLS_BookStructure
+        Public Property AssemblyName As String
+        Public Property Book As CLS_BookInfo
+        Public Property Description As String
+        Public Property Template As CLS_Template
+
+        Public Sub New(assemblyName As String, book As CLS_BookInfo, description As String, template As CLS_Template)
+            Me.AssemblyName = assemblyName
+            Me.Book = book
+            Me.Description = description
+            Me.Template = template
+        End Sub
+    End Class
+
+    ''' <summary>Base of a plug-in's table verification: the host calls ExecuteAssemblyBookStructure.</summary>
+    Public Class CLS_AssemblyStructure
+        Public Overridable Function GetDefaultBookStruct() As List(Of CLS_BookStructure)
+            Return New List(Of CLS_BookStructure)
+        End Function
+
+        ''' <summary>Creates or extends every book of GetDefaultBookStruct in the system database; returns 1.</summary>
+        Public Overridable Function ExecuteAssemblyBookStructure() As Integer
+            Using conn = BookStore.OpenSystem()
+                For Each bookStructure In GetDefaultBookStruct()
+                    BookStore.CreateOrExtendBook(conn, bookStructure)
+                Next
+            End Using
+            Return 1
+        End Function
+    End Class
+End Namespace
