@@ -28,7 +28,7 @@ Public Class ProyectosBaseTests
 
     <Test>
     Public Sub BaseProjectIsInsertedReadUpdatedAndListed()
-        Dim id = DAL.Insert(NewProject("Plant's Core", "A", "B"))
+        Dim id = DAL.Insert(NewProject("Plant's Core", "C"))
         Dim empty = DAL.Insert(NewProject("Vacío"))
         Assert.That(id, [Is].GreaterThan(0))
         Assert.That(empty, [Is].EqualTo(id + 1))
@@ -37,22 +37,20 @@ Public Class ProyectosBaseTests
         Assert.That(read.NombreProyectoB, [Is].EqualTo("Plant's Core"))
         Assert.That(read.DB_Pass, [Is].EqualTo("pw"))
         Assert.That(read.IdProject, [Is].EqualTo(7))
-        Assert.That(read.Detalle.Select(Function(d) d.Productos), [Is].EqualTo({"A", "B"}))
+        Assert.That(read.Detalle.Single().Productos, [Is].EqualTo("C"))
         Assert.That(DAL.GetByName("Plant's Core").Id, [Is].EqualTo(id))
         Assert.That(DAL.GetByName("Nadie"), [Is].Null)
 
         read.Descripcion = "Cambiado"
-        read.Detalle = {"C"}.Select(Function(p) New CLS_Proyectos_BaseDETInfo With {.Productos = p}).ToList()
-        DAL.Update(read)
+        read.Detalle = {"A", "B"}.Select(Function(p) New CLS_Proyectos_BaseDETInfo With {.Productos = p}).ToList()
+        Assert.That(DAL.Update(read), [Is].EqualTo(id))
         Dim updated = DAL.GetEntityObject(id)
         Assert.That(updated.Descripcion, [Is].EqualTo("Cambiado"))
-        Assert.That(updated.Detalle.Single().Productos, [Is].EqualTo("C"))
-        read.Detalle.Add(New CLS_Proyectos_BaseDETInfo With {.Productos = "B"})
-        DAL.Update(read)
+        Assert.That(updated.Detalle.Select(Function(d) d.Productos), [Is].EqualTo({"A", "B"}))
 
         Dim list = New CLS_Proyectos_BaseBAL().GetBaseProjectsList()
         Dim row = list.Select($"NUM_DOC = {id}").Single()
-        Assert.That(row("Productos"), [Is].EqualTo("C,B"))
+        Assert.That(row("Productos"), [Is].EqualTo("A,B"))
         Assert.That(row("USUARIO"), [Is].EqualTo("ADM"))
         Assert.That(list.Select($"NUM_DOC = {empty}").Single()("Productos"), [Is].EqualTo(""))
         Assert.That(New CLS_Proyectos_BaseBAL().GetEntityObject(row).NombreProyectoB, [Is].EqualTo("Plant's Core"))

@@ -31,6 +31,26 @@ Public Module TestDatabase
         End Function
     End Class
 
+    ''' <summary>The library's four books, as its plug-ins set them up.</summary>
+    Public Sub CreateLibraryBooks()
+        CreateBooks(New CLS_Config_EmuladorBAL().GetBookStructure("EmuladorLORVAVEXCore"), New CLS_Control_DemosBAL().GetBookStructure("EmuladorLORVAVEXCore"),
+                    New CLS_RequestDemos_BAL().GetBookStructure("EmuladorLORVAVEXCore"), New CLS_Proyectos_BaseBAL().GetBookStructure("EmuladorLORVAVEXCore"))
+    End Sub
+
+    ''' <summary>Closes every message box that the code under test opens, after it has shown; returns their texts.</summary>
+    Public Function DismissMessageBoxes() As List(Of String)
+        Dim texts As New List(Of String)
+        Dim timer As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   For Each box In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
+                                       texts.Add(String.Join(" ", box.Controls.Cast(Of Windows.Forms.Control).Select(Function(c) c.Text)) & box.Text)
+                                       box.Close()
+                                   Next
+                               End Sub
+        timer.Start()
+        Return texts
+    End Function
+
     Public Function Query(sql As String) As DataTable
         Return SqlHelper.ExecuteDatatable(sql, [GLOBAL].CONFIG.SystemConnectionString)
     End Function

@@ -118,7 +118,7 @@ Public Class CLS_MenuOption
 
     Private Sub ViewDemos()
         Try
-            Dim BAL = New LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer.CLS_ControlDemos_BAL
+            Dim BAL = New LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer.CLS_Control_DemosBAL
             Dim Subset = BAL.GetOrCreateSubsetControlDemos
 
             With New LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer.InternalBooks.CLS_SubSet
@@ -171,7 +171,7 @@ Public Class CLS_MenuOption
 
     Private Sub StartDemo()
         If Me.ParameterList.Count > 0 Then
-            Dim BAl = New LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer.CLS_ControlDemos_BAL
+            Dim BAl = New LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer.CLS_Control_DemosBAL
             ' CInt throws on a non-numeric parameter, and PerformOption reports the exception.
             BAl.StartDemo(CInt(Me.ParameterList(0)))
         Else
@@ -181,7 +181,7 @@ Public Class CLS_MenuOption
 
     Private Sub DeleteDemo()
         If Me.ParameterList.Count > 0 Then
-            Dim BAL = New LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer.CLS_ControlDemos_BAL()
+            Dim BAL = New LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer.CLS_Control_DemosBAL()
             ' The entity is fetched first so its name can be shown. A missing demo or missing
             ' parameter does nothing.
             Dim Info = BAL.GetEntityObject(CInt(Me.ParameterList(0)))
@@ -196,7 +196,7 @@ Public Class CLS_MenuOption
 
     Private Sub ExtendExpirationDate()
         If Me.ParameterList.Count > 0 Then
-            Dim BAl = New LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer.CLS_ControlDemos_BAL
+            Dim BAl = New LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer.CLS_Control_DemosBAL
             BAl.ExtendDate(CInt(Me.ParameterList(0)))
         End If
     End Sub
@@ -275,7 +275,7 @@ Public Class CLS_MenuOption
 
     Private Sub UpdateRequestDemos()
         Try
-            Dim BAL = New LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer.CLS_ControlDemos_BAL
+            Dim BAL = New LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer.CLS_Control_DemosBAL
 
             ' The success message appears only when the update returns True.
             If BAL.UpdateRequestDemos() Then

@@ -123,7 +123,7 @@ Partial Public Class DemoProjectWizardForm
                     ' web service returned.
                     ControlDemoInfo.RequestId = iRequestId
 
-                    Dim iControlDemos_BAL As New CLS_ControlDemos_BAL
+                    Dim iControlDemos_BAL As New CLS_Control_DemosBAL
                     m_IdDemo = ControlDemoBAL.Save(ControlDemoInfo)
 
                 End If

@@ -77,7 +77,7 @@ Partial Public Class DemoWizardForm
 
                 e.Valid = False
 
-                Dim ConfigBAL As New LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer.CLS_ControlDemos_BAL
+                Dim ConfigBAL As New LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer.CLS_Control_DemosBAL
 
                 ' SetProjectDemo must fill ControlDemoInfo before Save; Save returns the new demo
                 ' id, and any value of zero or less is reported as a cancelled process.

@@ -208,7 +208,7 @@ Public Class SendDemoRequestForm
             ' current value.
             If RequestId > 0 Then
                 DemoInfo.RequestId = RequestId
-                Dim controlDemoBAL As New CLS_ControlDemos_BAL
+                Dim controlDemoBAL As New CLS_Control_DemosBAL
                 IdDemo = controlDemoBAL.Save(DemoInfo)
             End If
 

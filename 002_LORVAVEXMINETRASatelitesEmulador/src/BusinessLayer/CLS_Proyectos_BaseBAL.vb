@@ -49,10 +49,5 @@ Namespace BusinessLayer
                 Throw New Exception(String.Format("CLS_Proyectos_BaseBAL.GetBookStructure : {0}", ex.Message), ex)
             End Try
         End Function
-
-        Private Shared Function NewField(ByVal FieldName As String, ByVal Description As String, ByVal FieldType As String, ByVal Length As Integer, Optional ByVal Section As Char = "E"c) As CLS_Template_Fields
-            Return New CLS_Template_Fields With {.FieldName = FieldName, .Description = Description, .FieldType = FieldType, .Length = Length,
-                .SectionType = Section, .ActualizaChecka = True, .isPassword = (FieldType = "CLAVE"), .Documentation = Description}
-        End Function
     End Class
 End Namespace

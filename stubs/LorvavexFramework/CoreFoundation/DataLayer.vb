@@ -77,7 +77,7 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer
             Using conn = BookStore.Open(connectionString), tr = conn.BeginTransaction()
                 Dim book = BookStore.FindBook(conn, bookName)
                 Dim sets = String.Join(", ", header.Select(Function(f, i) $"[{f.FieldName}] = @p{i}"))
-                Dim args = header.Select(Function(f) BookStore.DbValue(f)).Concat({CObj(id)}).ToArray()
+                Dim args = BookStore.Values(conn, book.HeaderTableName, header).Concat({CObj(id)}).ToArray()
                 If BookStore.Execute(conn, $"UPDATE {book.HeaderTableName} SET {sets} WHERE NUM_DOC = @p{header.Count} AND NUM_DOC > 0", args) = 0 Then Return 0
                 If details IsNot Nothing Then
                     BookStore.Execute(conn, $"DELETE FROM {book.DetailTableName} WHERE NUM_DOC = @p0", id)
@@ -104,9 +104,7 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer
             "CREATE TABLE IF NOT EXISTS dbBooks (Id INTEGER PRIMARY KEY AUTOINCREMENT, Name NVARCHAR(200), Description NVARCHAR(500), " &
             "HeaderTableName NVARCHAR(200), DetailTableName NVARCHAR(200), IsForModule BIT, ModuleName NVARCHAR(200), ActualFolio INT DEFAULT 0, TemplateVersion NVARCHAR(50));" &
             "CREATE TABLE IF NOT EXISTS dbTemplateFields (Id INTEGER PRIMARY KEY AUTOINCREMENT, BookId INT, FieldName NVARCHAR(200), Description NVARCHAR(500), " &
-            "FieldType NVARCHAR(20), Length INT, SectionType NVARCHAR(1), TabIndex INT, Hide BIT, Read_Only BIT, isPassword BIT, isMandatory BIT, DefaultValue NVARCHAR(500));" &
-            "CREATE TABLE IF NOT EXISTS dbHelp (Id INTEGER PRIMARY KEY AUTOINCREMENT, Description NVARCHAR(500), Code NVARCHAR(100), Field1 NVARCHAR(200), " &
-            "Field2 NVARCHAR(200), Header1 NVARCHAR(200), Header2 NVARCHAR(200), TableName NVARCHAR(200));"
+            "FieldType NVARCHAR(20), Length INT, SectionType NVARCHAR(1), TabIndex INT, Hide BIT, Read_Only BIT, isPassword BIT, isMandatory BIT, DefaultValue NVARCHAR(500));"
 
         Function Open(connectionString As String) As SqliteConnection
             Dim conn = SqlHelper.OpenConnection(connectionString)
@@ -130,7 +128,14 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer
         Function Query(conn As SqliteConnection, sql As String, ParamArray args As Object()) As DataTable
             Dim dt As New DataTable
             Using cmd = Command(conn, sql, args), reader = cmd.ExecuteReader()
-                dt.Load(reader)
+                For i = 0 To reader.FieldCount - 1
+                    dt.Columns.Add(reader.GetName(i), GetType(Object))
+                Next
+                While reader.Read()
+                    Dim values(reader.FieldCount - 1) As Object
+                    reader.GetValues(values)
+                    dt.Rows.Add(values)
+                End While
             End Using
             Return dt
         End Function
@@ -148,15 +153,43 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer
         End Function
 
         Function DbValue(field As CLS_FieldValues) As Object
-            If field.Value Is Nothing OrElse IsDBNull(field.Value) Then Return DBNull.Value
-            If field.FieldType = ModEnums.FieldType.Boolean Then Return If(CBool(field.Value), 1, 0)
-            Return field.Value
+            Return If(field.Value, DBNull.Value)
+        End Function
+
+        ''' <summary>The text that DATETIME values are kept as, and that date literals of the T-SQL are read into.</summary>
+        Function DateText(value As Date) As String
+            Return value.ToString("yyyy-MM-dd HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture)
+        End Function
+
+        ''' <summary>Converts a value to the column's type, as SQL Server converts implicitly (e.g. "True" into a BIT, "7" into a number).</summary>
+        Function Coerce(value As Object, sqlType As String) As Object
+            If value Is Nothing OrElse IsDBNull(value) Then Return DBNull.Value
+            Dim type = sqlType.ToUpperInvariant()
+            If type.StartsWith("NVARCHAR") OrElse type.StartsWith("VARCHAR") Then Return If(TypeOf value Is Date, DateText(CDate(value)), value.ToString())
+            If TypeOf value Is String AndAlso CStr(value).Trim() = "" Then Return If(type = "DATETIME", DBNull.Value, CObj(0))
+            Select Case type
+                Case "BIT" : Return If(CBool(value), 1, 0)
+                Case "DATETIME" : Return DateText(CDate(value))
+                Case "FLOAT" : Return CDbl(value)
+                Case "INT", "INTEGER" : Return CInt(value)
+                Case Else : Return value
+            End Select
+        End Function
+
+        Function ColumnTypes(conn As SqliteConnection, table As String) As Dictionary(Of String, String)
+            Return Query(conn, $"SELECT name, type FROM pragma_table_info('{table}')").Rows.Cast(Of DataRow).
+                ToDictionary(Function(r) CStr(r(0)), Function(r) CStr(r(1)), StringComparer.OrdinalIgnoreCase)
+        End Function
+
+        Function Values(conn As SqliteConnection, table As String, fields As List(Of CLS_FieldValues)) As Object()
+            Dim types = ColumnTypes(conn, table)
+            Return fields.Select(Function(f) If(types.ContainsKey(f.FieldName), Coerce(DbValue(f), types(f.FieldName)), DbValue(f))).ToArray()
         End Function
 
         Sub InsertRow(conn As SqliteConnection, table As String, fields As List(Of CLS_FieldValues))
             Dim names = String.Join(", ", fields.Select(Function(f) $"[{f.FieldName}]"))
             Dim marks = String.Join(", ", fields.Select(Function(f, i) "@p" & i))
-            Execute(conn, $"INSERT INTO {table} ({names}) VALUES ({marks})", fields.Select(Function(f) DbValue(f)).ToArray())
+            Execute(conn, $"INSERT INTO {table} ({names}) VALUES ({marks})", Values(conn, table, fields))
         End Sub
 
         Function FindBook(conn As SqliteConnection, bookName As String) As CLS_BookInfo

@@ -81,33 +81,14 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.BusinessLayer
     End Class
 
     Public Class CLS_HELP
-        ''' <summary>Help entries matching the given Id, Description, Code and TableName (those that are set).</summary>
+        ''' <summary>Help entries matching what the filter sets (Description, Code …).</summary>
         Public Function FindBy(filter As CLS_TabEstInfo) As List(Of CLS_TabEstInfo)
-            Using conn = BookStore.OpenSystem()
-                Dim dt = BookStore.Query(conn, "SELECT * FROM dbHelp WHERE (@p0 = 0 OR Id = @p0) AND (@p1 IS NULL OR Description = @p1) AND (@p2 IS NULL OR Code = @p2) AND (@p3 IS NULL OR TableName = @p3) ORDER BY Id",
-                                         filter.Id, NullIfEmpty(filter.Description), NullIfEmpty(filter.Code), NullIfEmpty(filter.TableName))
-                Return dt.Rows.Cast(Of DataRow).Select(Function(r) New CLS_TabEstInfo With {.Id = CInt(r("Id")), .Description = r("Description").ToString(),
-                    .Code = r("Code").ToString(), .Field1 = r("Field1").ToString(), .Field2 = r("Field2").ToString(), .Header1 = r("Header1").ToString(),
-                    .Header2 = r("Header2").ToString(), .TableName = r("TableName").ToString()}).ToList()
-            End Using
+            Return RecordStore.FindBy(PROCNASA.GLOBAL.CONFIG.SystemConnectionString, "dbHelp", filter)
         End Function
 
         ''' <summary>Inserts the entry (Id 0) or updates it; returns its Id.</summary>
         Public Function Save(info As CLS_TabEstInfo) As Integer
-            Using conn = BookStore.OpenSystem()
-                Dim values As Object() = {info.Description, info.Code, info.Field1, info.Field2, info.Header1, info.Header2, info.TableName, info.Id}
-                If info.Id > 0 Then
-                    BookStore.Execute(conn, "UPDATE dbHelp SET Description = @p0, Code = @p1, Field1 = @p2, Field2 = @p3, Header1 = @p4, Header2 = @p5, TableName = @p6 WHERE Id = @p7", values)
-                Else
-                    BookStore.Execute(conn, "INSERT INTO dbHelp (Description, Code, Field1, Field2, Header1, Header2, TableName) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6)", values)
-                    info.Id = CInt(BookStore.Scalar(conn, "SELECT last_insert_rowid()"))
-                End If
-                Return info.Id
-            End Using
-        End Function
-
-        Private Shared Function NullIfEmpty(value As String) As Object
-            Return If(String.IsNullOrEmpty(value), Nothing, value)
+            Return RecordStore.Save(PROCNASA.GLOBAL.CONFIG.SystemConnectionString, "dbHelp", info)
         End Function
     End Class
 

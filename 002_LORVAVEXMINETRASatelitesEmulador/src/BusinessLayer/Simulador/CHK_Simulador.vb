@@ -86,7 +86,7 @@ Namespace BusinessLayer.Simulador
             ret.Add(bitAcceso.GetBookStructure(m_AssemblyName))
             Dim emulador As New CLS_Config_EmuladorBAL
             ret.Add(emulador.GetBookStructure(m_AssemblyName))
-            Dim controlDemos As New CLS_ControlDemos_BAL
+            Dim controlDemos As New CLS_Control_DemosBAL
             ret.Add(controlDemos.GetBookStructure(m_AssemblyName))
             Dim proyectosBase As New CLS_Proyectos_BaseBAL
             ret.Add(proyectosBase.GetBookStructure(m_AssemblyName))
@@ -118,7 +118,7 @@ Namespace BusinessLayer.Simulador
         Private Function CreateSubSet()
 
             ' Verificar existencia de subset
-            Dim BALController As New CLS_ControlDemos_BAL
+            Dim BALController As New CLS_Control_DemosBAL
             Dim SubsetControlDemosDefault As CLS_SubsetInfo = BALController.GetOrCreateDefaultSubsetControlDemos
             Dim SubsetControlDemos As CLS_SubsetInfo = BALController.GetOrCreateSubsetControlDemos()
             ' Visual buttons go only to the subset returned by GetOrCreateSubsetControlDemos, not
@@ -164,7 +164,7 @@ Namespace BusinessLayer.Simulador
                 Dim MenuParentId As Integer = CreateMenuItem(MenuBAL, Menus, 0, OptionName, "", OptionName)
 
                 ''Crear los procesos de Control de Demos Opciones Demo
-                Dim ControlDemosBAL As New CLS_ControlDemos_BAL
+                Dim ControlDemosBAL As New CLS_Control_DemosBAL
                 Dim SubsetControlDemos As CLS_SubsetInfo = ControlDemosBAL.GetOrCreateDefaultSubsetControlDemos()
                 Dim ProyectosBase As New CLS_Proyectos_BaseBAL
                 Dim SubsetProyectosBase As CLS_SubsetInfo = ProyectosBase.GetOrCreateSubsetControlProyectosBase()
@@ -540,7 +540,7 @@ Namespace BusinessLayer.Simulador
         Public Sub VerifyDefaultViews()
             Try
 
-                Dim DBControlDemos As New CLS_ControlDemos_BAL
+                Dim DBControlDemos As New CLS_Control_DemosBAL
                 DBControlDemos.GetOrCreateViewControlDemos()
 
             Catch ex As Exception

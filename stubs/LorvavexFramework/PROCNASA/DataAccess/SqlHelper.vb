@@ -1,8 +1,9 @@
 ' Stand-in for the framework's SqlHelper (LORVAVEX.PROCNASA.DataAccess), which talks to SQL Server.
 ' This replacement keeps the same calls but runs the given T-SQL on SQLite through Mono.Data.Sqlite:
-' a small interpreter carries out the batch (variables, IF / WHILE, cursors, #temp tables) and
-' translates every plain statement into SQLite's dialect. Each database is one SQLite file in a
-' folder per server (see GetSQLDataDirectory); connecting never creates a database.
+' a small interpreter carries out the batch (BEGIN/END, IF/ELSE, WHILE, DECLARE/SET variables,
+' cursors, #temp tables, BACKUP DATABASE) and translates every plain statement into SQLite's dialect (TOP n,
+' @@ROWCOUNT, ISNULL, GETDATE, LEN, string "+", date strings). Each database is one SQLite file in a folder
+' per server (see GetSQLDataDirectory); connecting never creates a database.
 Option Strict Off
 Option Explicit On
 Option Infer On
@@ -103,7 +104,7 @@ Namespace LORVAVEX.PROCNASA.DataAccess
             Using conn = OpenConnection(cs)
                 Try
                     Dim parser As New Parser With {.T = Tokenize(sql)}
-                    Dim b As New Batch With {.Conn = conn}
+                    Dim b As New Batch With {.Conn = conn, .Cs = cs}
                     b.RunAll(parser.ParseAll())
                     changes = b.Changes
                     Return b.Result
@@ -147,7 +148,7 @@ Namespace LORVAVEX.PROCNASA.DataAccess
             End Function
         End Class
 
-        Private Shared ReadOnly TwoCharOps As String() = {"<>", "<=", ">=", "!=", "!<", "!>", "+=", "-=", "*=", "/=", "%=", "||"}
+        Private Shared ReadOnly TwoCharOps As String() = {"<>", "<=", ">=", "!=", "||"}
 
         Private Shared Function IsIdentChar(c As Char) As Boolean
             Return Char.IsLetterOrDigit(c) OrElse c = "_"c OrElse c = "$"c OrElse c = "#"c
@@ -216,6 +217,11 @@ Namespace LORVAVEX.PROCNASA.DataAccess
             Loop
         End Function
 
+        ' The text of a string literal token, without its quotes and with '' as '.
+        Private Shared Function StrValue(x As Tok) As String
+            Return x.Text.Substring(1, x.Text.Length - 2).Replace("''", "'")
+        End Function
+
         Private Shared Function IsWordCh(c As Char) As Boolean
             Return Char.IsLetterOrDigit(c) OrElse "_@$'[]""".IndexOf(c) >= 0
         End Function
@@ -265,41 +271,24 @@ Namespace LORVAVEX.PROCNASA.DataAccess
             Throw New Exception("Incorrect syntax near '('.")
         End Function
 
-        ' Index of the first token at parenthesis depth 0 that is one of the words, or -1.
-        Private Shared Function FindTop(s As List(Of Tok), ParamArray w() As String) As Integer
-            Dim d = 0
-            For k = 0 To s.Count - 1
-                If s(k).IsOp("(") Then
-                    d += 1
-                ElseIf s(k).IsOp(")") Then
-                    d -= 1
-                ElseIf d = 0 AndAlso s(k).IsWord(w) Then
-                    Return k
-                End If
-            Next
-            Return -1
-        End Function
-
         ' ============================== parser ==============================
 
         Private Class Node
-            Public Kind As String          ' SQL BLOCK IF WHILE DECLARE SET CURSOR OPEN FETCH CLOSE DEALLOCATE TRAN BREAK CONTINUE RETURN NOP
+            Public Kind As String          ' SQL BLOCK IF WHILE DECLARE SET CURSOR OPEN FETCH CLOSE DEALLOCATE BACKUP
             Public Toks As List(Of Tok)    ' plain SQL, condition, expression or cursor SELECT
-            Public Name As String          ' variable, cursor, transaction verb
-            Public Extra As String         ' FETCH direction
-            Public Names As New List(Of String)
+            Public Name As String          ' variable, cursor or database
+            Public Names As New List(Of String)   ' FETCH's variables; BACKUP's file
             Public Decls As New List(Of Decl)
             Public Body As New List(Of Node)
             Public ElseNode As Node
         End Class
 
         Private Class Decl
-            Public Name As String, TypeName As String, Init As List(Of Tok), Cols As List(Of Tok)
+            Public Name As String, TypeName As String, Init As List(Of Tok)
         End Class
 
         Private Shared ReadOnly StartKw As New HashSet(Of String)({"SELECT", "INSERT", "UPDATE", "DELETE", "CREATE", "DROP", "ALTER",
-            "DECLARE", "SET", "IF", "WHILE", "BEGIN", "END", "ELSE", "OPEN", "FETCH", "CLOSE", "DEALLOCATE", "PRINT", "RETURN",
-            "TRUNCATE", "BREAK", "CONTINUE", "COMMIT", "ROLLBACK"})
+            "DECLARE", "SET", "IF", "WHILE", "BEGIN", "END", "ELSE", "OPEN", "FETCH", "CLOSE", "DEALLOCATE", "BACKUP"})
 
         Private Class Parser
             Public T As List(Of Tok), P As Integer
@@ -321,6 +310,10 @@ Namespace LORVAVEX.PROCNASA.DataAccess
                 P += 1
                 Return T(P - 1)
             End Function
+            Private Sub Expect(w As String)
+                If Not (AtWord(w) OrElse AtOp(w)) Then Throw Fail()
+                P += 1
+            End Sub
             Private Sub SkipSemis()
                 While AtOp(";") : P += 1 : End While
             End Sub
@@ -340,17 +333,12 @@ Namespace LORVAVEX.PROCNASA.DataAccess
                 Dim t0 = T(P), nd As New Node With {.Kind = "SQL"}
                 Select Case If(t0.Kind = TK.Word, t0.Up, "")
                     Case "BEGIN"
-                        P += 1
-                        If AtWord("TRAN", "TRANSACTION") Then
-                            P += 1 : nd.Kind = "TRAN" : nd.Name = "BEGIN"
-                        Else
-                            nd.Kind = "BLOCK"
-                            Do
-                                SkipSemis()
-                                If AtWord("END") Then P += 1 : Exit Do
-                                nd.Body.Add(ParseStmt())
-                            Loop
-                        End If
+                        P += 1 : nd.Kind = "BLOCK"
+                        Do
+                            SkipSemis()
+                            If AtWord("END") Then P += 1 : Exit Do
+                            nd.Body.Add(ParseStmt())
+                        Loop
                     Case "IF", "WHILE"
                         P += 1 : nd.Kind = t0.Up : nd.Toks = ScanExpr(False)
                         If nd.Toks.Count = 0 Then Throw Fail()
@@ -362,11 +350,11 @@ Namespace LORVAVEX.PROCNASA.DataAccess
                         End If
                     Case "DECLARE"
                         P += 1
-                        If Peek() IsNot Nothing AndAlso Peek().Kind = TK.Word AndAlso Peek(1) IsNot Nothing AndAlso Peek(1).IsWord("CURSOR", "INSENSITIVE", "SCROLL") Then
-                            nd.Kind = "CURSOR" : nd.Name = T(P).Up
-                            While P < T.Count AndAlso Not AtWord("FOR") : P += 1 : End While
+                        If Peek() IsNot Nothing AndAlso Peek().Kind = TK.Word AndAlso Peek(1) IsNot Nothing AndAlso Peek(1).IsWord("CURSOR") Then
+                            nd.Kind = "CURSOR" : nd.Name = T(P).Up : P += 2
+                            If Not AtWord("FOR") Then Throw Fail()
                             P += 1
-                            If Not AtWord("SELECT", "WITH") Then Throw Fail()
+                            If Not AtWord("SELECT") Then Throw Fail()
                             nd.Toks = ScanPlain()
                         Else
                             nd.Kind = "DECLARE"
@@ -374,10 +362,7 @@ Namespace LORVAVEX.PROCNASA.DataAccess
                                 Dim d As New Decl With {.Name = Take(TK.Var).Up}
                                 If AtWord("AS") Then P += 1
                                 d.TypeName = Take(TK.Word).Up
-                                If AtOp("(") Then
-                                    Dim e = MatchParen(T, P)
-                                    d.Cols = T.GetRange(P, e - P + 1) : P = e + 1
-                                End If
+                                If AtOp("(") Then P = MatchParen(T, P) + 1   ' length or precision, as in VARCHAR(100)
                                 If AtOp("=") Then P += 1 : d.Init = ScanExpr(True)
                                 nd.Decls.Add(d)
                                 If Not AtOp(",") Then Exit Do
@@ -385,41 +370,28 @@ Namespace LORVAVEX.PROCNASA.DataAccess
                             Loop
                         End If
                     Case "SET"
-                        P += 1
-                        If Peek() IsNot Nothing AndAlso Peek().Kind = TK.Var Then
-                            nd.Kind = "SET" : nd.Name = T(P).Up
-                            Dim v = T(P) : P += 1
-                            Dim op = Take(TK.Op)
-                            If Not op.Text.EndsWith("=") Then P -= 1 : Throw Fail()
-                            nd.Toks = ScanExpr(False)
-                            If op.Text.Length = 2 Then   ' SET @a += x  ->  @a + (x)
-                                Dim e As New List(Of Tok) From {v, New Tok(TK.Op, op.Text.Substring(0, 1), True), New Tok(TK.Op, "(", True)}
-                                e.AddRange(nd.Toks) : e.Add(New Tok(TK.Op, ")", False)) : nd.Toks = e
-                            End If
-                        Else
-                            nd.Kind = "NOP" : ScanExpr(False)   ' SET NOCOUNT ON and other session options
-                        End If
+                        P += 1 : nd.Kind = "SET" : nd.Name = Take(TK.Var).Up
+                        If Not AtOp("=") Then Throw Fail()
+                        P += 1 : nd.Toks = ScanExpr(False)
                     Case "OPEN", "CLOSE", "DEALLOCATE"
-                        P += 1 : nd.Kind = t0.Up
-                        If AtWord("GLOBAL") Then P += 1
-                        nd.Name = Take(TK.Word).Up
+                        P += 1 : nd.Kind = t0.Up : nd.Name = Take(TK.Word).Up
                     Case "FETCH"
-                        P += 1 : nd.Kind = "FETCH" : nd.Extra = "NEXT"
-                        If AtWord("NEXT", "PRIOR", "FIRST", "LAST") Then nd.Extra = T(P).Up : P += 1
+                        P += 1 : nd.Kind = "FETCH"
+                        If AtWord("NEXT") Then P += 1
                         If AtWord("FROM") Then P += 1
-                        If AtWord("GLOBAL") Then P += 1
                         nd.Name = Take(TK.Word).Up
-                        If AtWord("INTO") Then
-                            Do
-                                P += 1 : nd.Names.Add(Take(TK.Var).Up)
-                            Loop While AtOp(",")
+                        If Not AtWord("INTO") Then Throw Fail()
+                        Do
+                            P += 1 : nd.Names.Add(Take(TK.Var).Up)
+                        Loop While AtOp(",")
+                    Case "BACKUP"   ' BACKUP DATABASE name TO DISK = 'file' [WITH option, ...]
+                        P += 1 : nd.Kind = "BACKUP" : Expect("DATABASE")
+                        nd.Name = Take(TK.Word).Text.Trim("["c, "]"c, """"c)
+                        Expect("TO") : Expect("DISK") : Expect("=")
+                        nd.Names.Add(StrValue(Take(TK.Str)))
+                        If AtWord("WITH") Then
+                            Do : P += 1 : Take(TK.Word) : Loop While AtOp(",")
                         End If
-                    Case "COMMIT", "ROLLBACK"
-                        P += 1 : nd.Kind = "TRAN" : nd.Name = t0.Up
-                        If AtWord("TRAN", "TRANSACTION", "WORK") Then P += 1
-                    Case "PRINT", "RETURN", "BREAK", "CONTINUE"
-                        P += 1 : nd.Kind = If(t0.Up = "PRINT", "NOP", t0.Up)
-                        If t0.Up = "PRINT" OrElse t0.Up = "RETURN" Then ScanExpr(False)
                     Case "END", "ELSE"
                         Throw Fail()
                     Case Else
@@ -450,9 +422,8 @@ Namespace LORVAVEX.PROCNASA.DataAccess
                 Return T.GetRange(st, P - st)
             End Function
 
-            ' A plain SQL statement: up to the next statement-start keyword at depth 0, with the exceptions
-            ' UPDATE ... SET, INSERT ... SELECT, UNION/ALL/EXCEPT/INTERSECT/AS SELECT, CASE ... END,
-            ' DROP TABLE IF, ON DELETE/UPDATE, ALTER TABLE ... DROP/ALTER, WITH cte ... SELECT.
+            ' A plain SQL statement: up to ";" or the next statement-start keyword at depth 0, except
+            ' UPDATE ... SET, INSERT ... SELECT, UNION [ALL] SELECT and anything inside CASE ... END.
             Private Function ScanPlain() As List(Of Tok)
                 Dim st = P, verb = T(P).Up, depth = 0, cs = 0, setSeen = False, selSeen = False, valuesSeen = False
                 P += 1
@@ -471,16 +442,11 @@ Namespace LORVAVEX.PROCNASA.DataAccess
                     ElseIf depth = 0 AndAlso x.IsOp(";") Then
                         Exit While
                     ElseIf depth = 0 AndAlso cs = 0 AndAlso x.Kind = TK.Word AndAlso StartKw.Contains(x.Up) Then
-                        If verb = "WITH" AndAlso x.IsWord("SELECT", "INSERT", "UPDATE", "DELETE") Then
-                            verb = x.Up
-                        ElseIf x.Up = "SET" AndAlso verb = "UPDATE" AndAlso Not setSeen Then
+                        If x.Up = "SET" AndAlso verb = "UPDATE" AndAlso Not setSeen Then
                             setSeen = True
-                        ElseIf x.Up = "SELECT" AndAlso (Array.IndexOf({"UNION", "ALL", "EXCEPT", "INTERSECT", "AS"}, prev) >= 0 OrElse
+                        ElseIf x.Up = "SELECT" AndAlso (prev = "UNION" OrElse prev = "ALL" OrElse
                                                         (verb = "INSERT" AndAlso Not selSeen AndAlso Not valuesSeen)) Then
                             selSeen = True
-                        ElseIf x.Up = "IF" AndAlso Array.IndexOf({"TABLE", "VIEW", "INDEX", "TRIGGER"}, prev) >= 0 Then
-                        ElseIf (x.Up = "DELETE" OrElse x.Up = "UPDATE") AndAlso prev = "ON" Then
-                        ElseIf verb = "ALTER" AndAlso (x.Up = "DROP" OrElse x.Up = "ALTER") Then
                         Else
                             Exit While
                         End If
@@ -503,38 +469,29 @@ Namespace LORVAVEX.PROCNASA.DataAccess
 
         Private Shared ReadOnly TextTypes As String() = {"VARCHAR", "NVARCHAR", "CHAR", "NCHAR", "TEXT", "NTEXT", "SYSNAME"}
         Private Shared ReadOnly IntTypes As String() = {"INT", "INTEGER", "BIGINT", "SMALLINT", "TINYINT", "BIT"}
-        Private Shared ReadOnly TableHints As String() = {"NOLOCK", "READUNCOMMITTED", "ROWLOCK", "UPDLOCK", "HOLDLOCK", "NOWAIT", "READPAST", "TABLOCK", "TABLOCKX", "PAGLOCK", "XLOCK", "READCOMMITTED", "SERIALIZABLE"}
-        Private Shared ReadOnly CallNames As String() = {"ISNULL", "LEN", "SUBSTRING", "GETDATE", "GETUTCDATE", "SCOPE_IDENTITY", "NEWID", "CHARINDEX", "LEFT", "RIGHT", "CONVERT", "OBJECT_ID"}
-        Private Shared ReadOnly TextFuncs As String() = {"UPPER", "LOWER", "LTRIM", "RTRIM", "TRIM", "SUBSTR", "SUBSTRING", "REPLACE", "STR", "CHAR", "NCHAR", "CONCAT", "SPACE", "REPLICATE", "FORMAT"}
+        Private Shared ReadOnly CallNames As String() = {"ISNULL", "LEN", "GETDATE"}
+        Private Shared ReadOnly TextFuncs As String() = {"UPPER", "LOWER", "LTRIM", "RTRIM", "TRIM", "REPLACE", "CHAR"}
         ' words that end an operand chain when looking for string operands around "+"
         Private Shared ReadOnly ExprStops As New HashSet(Of String)({"SELECT", "FROM", "WHERE", "AND", "OR", "NOT", "WHEN", "THEN", "ELSE", "END", "CASE",
             "AS", "IS", "IN", "LIKE", "BETWEEN", "ON", "JOIN", "SET", "VALUES", "ORDER", "BY", "GROUP", "HAVING", "LIMIT", "INTO", "UNION", "ALL",
             "DISTINCT", "EXISTS", "ASC", "DESC", "INSERT", "UPDATE", "DELETE", "TOP", "ESCAPE"})
 
         Private Class Batch
-            Public Conn As SqliteConnection
+            Public Conn As SqliteConnection, Cs As String
             Public Result As DataTable, Changes As Integer
-            Private Flow As String          ' BREAK, CONTINUE or RETURN while unwinding
             Private FetchStatus As Integer = -1
             Private ReadOnly Vars As New Dictionary(Of String, VarInfo)(StringComparer.OrdinalIgnoreCase)
             Private ReadOnly Cursors As New Dictionary(Of String, CursorInfo)(StringComparer.OrdinalIgnoreCase)
 
             Public Sub RunAll(nodes As List(Of Node))
-                For Each nd In nodes
-                    Exec(nd)
-                    If Flow = "RETURN" Then Exit For
-                    Flow = Nothing
-                Next
+                For Each nd In nodes : Exec(nd) : Next
             End Sub
 
             Private Sub Exec(nd As Node)
                 Select Case nd.Kind
                     Case "SQL" : ExecSql(nd.Toks)
                     Case "BLOCK"
-                        For Each s In nd.Body
-                            Exec(s)
-                            If Flow IsNot Nothing Then Return
-                        Next
+                        For Each s In nd.Body : Exec(s) : Next
                     Case "IF"
                         If Cond(nd.Toks) Then
                             Exec(nd.Body(0))
@@ -542,23 +499,12 @@ Namespace LORVAVEX.PROCNASA.DataAccess
                             Exec(nd.ElseNode)
                         End If
                     Case "WHILE"
-                        While Cond(nd.Toks)
-                            Exec(nd.Body(0))
-                            If Flow = "RETURN" Then Exit While
-                            If Flow = "BREAK" Then Flow = Nothing : Exit While
-                            Flow = Nothing
-                        End While
-                    Case "BREAK", "CONTINUE", "RETURN" : Flow = nd.Kind
+                        While Cond(nd.Toks) : Exec(nd.Body(0)) : End While
                     Case "DECLARE"
                         For Each d In nd.Decls
                             Dim v As VarInfo = Nothing
-                            Dim isNew = Not Vars.TryGetValue(d.Name, v)
-                            If isNew Then v = New VarInfo() : Vars(d.Name) = v
+                            If Not Vars.TryGetValue(d.Name, v) Then v = New VarInfo() : Vars(d.Name) = v
                             v.TypeName = d.TypeName
-                            If d.TypeName = "TABLE" AndAlso isNew Then   ' table variable -> temp table tv_<name>
-                                Dim s = Tokenize("CREATE TEMP TABLE " & TableVarName(d.Name)) : s.AddRange(d.Cols)
-                                Run(s, False)
-                            End If
                             If d.Init IsNot Nothing Then v.Value = Coerce(v.TypeName, Eval(d.Init))
                         Next
                     Case "SET" : Assign(nd.Name, Eval(nd.Toks))
@@ -580,13 +526,13 @@ Namespace LORVAVEX.PROCNASA.DataAccess
                     Case "FETCH"
                         Dim c = GetCursor(nd.Name)
                         If Not c.IsOpen Then Throw New Exception("The cursor is not open.")
-                        Dim cur = If(nd.Extra = "FIRST", 0, If(nd.Extra = "LAST", c.Rows.Count - 1, If(nd.Extra = "PRIOR", c.Pos - 2, c.Pos)))
-                        If cur < 0 OrElse cur >= c.Rows.Count Then
-                            FetchStatus = -1 : c.Pos = If(cur < 0, 0, c.Rows.Count + 1)
+                        If c.Pos >= c.Rows.Count Then
+                            FetchStatus = -1
                         Else
-                            FetchStatus = 0 : c.Pos = cur + 1
-                            Dim row = c.Rows(cur)
-                            If nd.Names.Count > 0 AndAlso nd.Names.Count <> row.Length Then Throw New Exception("Cursorfetch: The number of variables declared in the INTO list must match that of selected columns.")
+                            FetchStatus = 0
+                            Dim row = c.Rows(c.Pos)
+                            c.Pos += 1
+                            If nd.Names.Count <> row.Length Then Throw New Exception("Cursorfetch: The number of variables declared in the INTO list must match that of selected columns.")
                             For k = 0 To nd.Names.Count - 1 : Assign(nd.Names(k), row(k)) : Next
                         End If
                     Case "CLOSE"
@@ -595,10 +541,12 @@ Namespace LORVAVEX.PROCNASA.DataAccess
                         c.IsOpen = False : c.Rows = Nothing
                     Case "DEALLOCATE"
                         GetCursor(nd.Name) : Cursors.Remove(nd.Name)
-                    Case "TRAN"
-                        Using cmd = Conn.CreateCommand()
-                            cmd.CommandText = nd.Name
-                            cmd.ExecuteNonQuery()
+                    Case "BACKUP"   ' copies <name>.db of the server's folder, read with sharing: this batch's connection may hold it open
+                        Dim src = Path.Combine(GetSQLDataDirectory(Cs), nd.Name & ".db"), dest = Path.GetFullPath(nd.Names(0))
+                        If Not File.Exists(src) Then Throw New Exception("Database '" & nd.Name & "' does not exist. Make sure that the name is entered correctly.")
+                        Directory.CreateDirectory(Path.GetDirectoryName(dest))
+                        Using fi As New FileStream(src, FileMode.Open, FileAccess.Read, FileShare.ReadWrite), fo As New FileStream(dest, FileMode.Create, FileAccess.Write)
+                            fi.CopyTo(fo)
                         End Using
                 End Select
             End Sub
@@ -619,10 +567,6 @@ Namespace LORVAVEX.PROCNASA.DataAccess
                 Dim v = GetVar(name)
                 v.Value = Coerce(v.TypeName, value)
             End Sub
-
-            Private Shared Function TableVarName(name As String) As String
-                Return "tv_" & name.TrimStart("@"c).ToLowerInvariant()
-            End Function
 
             ' Value converted to the variable's declared type, as SQL Server does on assignment.
             Private Shared Function Coerce(typeName As String, v As Object) As Object
@@ -667,65 +611,24 @@ Namespace LORVAVEX.PROCNASA.DataAccess
                 Return Convert.ToInt64(Eval(s)) = 1
             End Function
 
-            Private Sub Run(s As List(Of Tok), countChanges As Boolean)
+            ' A SELECT gives the batch's result set (the first one is kept); INSERT / UPDATE / DELETE set Changes.
+            Private Sub ExecSql(s As List(Of Tok))
+                Dim verb = s(0).Up
+                If verb = "SELECT" Then
+                    Using cmd = MakeCommand(s), rd = cmd.ExecuteReader()
+                        If Result Is Nothing Then Result = ReadTable(rd)
+                    End Using
+                    Return
+                End If
                 Using cmd = MakeCommand(s)
                     cmd.ExecuteNonQuery()
                 End Using
-                If countChanges Then
+                If verb = "INSERT" OrElse verb = "UPDATE" OrElse verb = "DELETE" Then
                     Using cmd = Conn.CreateCommand()
                         cmd.CommandText = "SELECT changes()"
                         Changes = Convert.ToInt32(cmd.ExecuteScalar())
                     End Using
                 End If
-            End Sub
-
-            Private Sub ExecSql(s As List(Of Tok))
-                Dim verb = s(0).Up
-                If verb = "WITH" Then
-                    Dim k = FindTop(s, "SELECT", "INSERT", "UPDATE", "DELETE")
-                    verb = If(k >= 0, s(k).Up, "")
-                End If
-                If verb <> "SELECT" Then
-                    Run(s, verb = "INSERT" OrElse verb = "UPDATE" OrElse verb = "DELETE")
-                    Return
-                End If
-                If s(0).IsWord("SELECT") Then
-                    ' SELECT cols INTO table FROM ...  ->  CREATE [TEMP] TABLE table AS SELECT cols FROM ...
-                    Dim into = FindTop(s, "INTO")
-                    If into > 0 AndAlso into + 1 < s.Count Then
-                        Dim t = Tokenize(If(s(into + 1).Kind = TK.Temp, "CREATE TEMP TABLE", "CREATE TABLE"))
-                        t.Add(s(into + 1)) : t.AddRange(Tokenize(" AS"))
-                        t.AddRange(s.GetRange(0, into)) : t.AddRange(s.GetRange(into + 2, s.Count - into - 2))
-                        Run(t, False)
-                        Return
-                    End If
-                    ' SELECT @a = expr, @b = expr FROM ...  (the last row's values win, no row keeps them)
-                    Dim first = 1   ' first select-list item, after DISTINCT / TOP n
-                    If first < s.Count AndAlso s(first).IsWord("DISTINCT", "ALL") Then first += 1
-                    If first + 1 < s.Count AndAlso s(first).IsWord("TOP") Then first = If(s(first + 1).IsOp("("), MatchParen(s, first + 1), first + 1) + 1
-                    Dim targets As New List(Of String), q As New List(Of Tok), d = 0, i = 0
-                    While i < s.Count
-                        Dim x = s(i)
-                        If x.IsOp("(") Then d += 1
-                        If x.IsOp(")") Then d -= 1
-                        If d = 0 AndAlso i >= first AndAlso x.Kind = TK.Var AndAlso i + 1 < s.Count AndAlso s(i + 1).IsOp("=") AndAlso (i = first OrElse s(i - 1).IsOp(",")) Then
-                            targets.Add(x.Up) : i += 2
-                            Continue While
-                        End If
-                        q.Add(x) : i += 1
-                    End While
-                    If targets.Count > 0 Then
-                        Using cmd = MakeCommand(q), rd = cmd.ExecuteReader()
-                            While rd.Read()
-                                For k = 0 To targets.Count - 1 : Assign(targets(k), ReadValue(rd, k)) : Next
-                            End While
-                        End Using
-                        Return
-                    End If
-                End If
-                Using cmd = MakeCommand(s), rd = cmd.ExecuteReader()
-                    If Result Is Nothing Then Result = ReadTable(rd)
-                End Using
             End Sub
 
             ' Translated SQLite command with the variables it uses bound as parameters.
@@ -747,69 +650,28 @@ Namespace LORVAVEX.PROCNASA.DataAccess
 
             Private Function Translate(src As List(Of Tok)) As List(Of Tok)
                 Dim s As New List(Of Tok)(src)
-                If s.Count > 2 AndAlso s(0).IsWord("CREATE") Then
-                    If s(1).IsWord("TABLE") AndAlso s(2).Kind = TK.Temp Then s.Insert(1, Raw("TEMP", True))
-                    FixIdentity(s)
-                ElseIf s.Count > 2 AndAlso s(0).IsWord("DROP") AndAlso s(1).IsWord("TABLE") AndAlso s(2).Kind = TK.Temp Then
-                    s.InsertRange(2, Tokenize(" IF EXISTS"))
-                ElseIf s.Count > 1 AndAlso s(0).IsWord("TRUNCATE") AndAlso s(1).IsWord("TABLE") Then
-                    s.RemoveRange(0, 2) : s.InsertRange(0, Tokenize("DELETE FROM"))
-                End If
+                ' CREATE TABLE #x -> CREATE TEMP TABLE tmp_x (Map renames every #x to tmp_x)
+                If s.Count > 2 AndAlso s(0).IsWord("CREATE") AndAlso s(1).IsWord("TABLE") AndAlso s(2).Kind = TK.Temp Then s.Insert(1, Raw("TEMP", True))
                 Return Concat(TopToLimit(Map(s)))
             End Function
 
-            ' "col TYPE IDENTITY(1,1) ..." -> "col INTEGER PRIMARY KEY AUTOINCREMENT"
-            Private Shared Sub FixIdentity(s As List(Of Tok))
-                Dim k = s.FindIndex(Function(x) x.IsWord("IDENTITY"))
-                While k > 0
-                    Dim st = k - 1, d = 0
-                    While st > 0 AndAlso Not (d = 0 AndAlso (s(st).IsOp("(") OrElse s(st).IsOp(",")))
-                        If s(st).IsOp(")") Then d += 1
-                        If s(st).IsOp("(") Then d -= 1
-                        st -= 1
-                    End While
-                    Dim en = k + 1 : d = 0
-                    While en < s.Count AndAlso Not (d = 0 AndAlso (s(en).IsOp(",") OrElse s(en).IsOp(")")))
-                        If s(en).IsOp("(") Then d += 1
-                        If s(en).IsOp(")") Then d -= 1
-                        en += 1
-                    End While
-                    s.RemoveRange(st + 2, en - st - 2)
-                    s.InsertRange(st + 2, Tokenize(" INTEGER PRIMARY KEY AUTOINCREMENT"))
-                    k = s.FindIndex(Function(x) x.IsWord("IDENTITY"))
-                End While
-            End Sub
-
-            ' Names, variables, globals, table hints and the T-SQL functions SQLite lacks.
-            Private Function Map(s As List(Of Tok)) As List(Of Tok)
+            ' #temp names, variables, @@ROWCOUNT / @@FETCH_STATUS and the T-SQL functions SQLite lacks.
+            Private Shared Function Map(s As List(Of Tok)) As List(Of Tok)
                 Dim r As New List(Of Tok), i = 0
                 While i < s.Count
-                    Dim x = s(i), nx = If(i + 1 < s.Count, s(i + 1), Nothing)
-                    If x.Kind = TK.Word AndAlso nx IsNot Nothing AndAlso nx.IsOp("(") AndAlso Array.IndexOf(CallNames, x.Up) >= 0 Then
-                        Dim after = MapCall(s, i, r)
-                        If after > 0 Then i = after : Continue While
-                    End If
-                    If (x.IsWord("WITH") OrElse x.IsOp("(")) AndAlso nx IsNot Nothing AndAlso i + 2 < s.Count Then
-                        Dim hintAt = If(x.IsOp("("), i + 1, i + 2)
-                        If (x.IsOp("(") OrElse nx.IsOp("(")) AndAlso s(hintAt).Kind = TK.Word AndAlso Array.IndexOf(TableHints, s(hintAt).Up) >= 0 Then
-                            i = MatchParen(s, If(x.IsOp("("), i, i + 1)) + 1 : Continue While
-                        End If
+                    Dim x = s(i)
+                    If x.Kind = TK.Word AndAlso i + 1 < s.Count AndAlso s(i + 1).IsOp("(") AndAlso Array.IndexOf(CallNames, x.Up) >= 0 Then
+                        i = MapCall(s, i, r)
+                        Continue While
                     End If
                     Select Case x.Kind
+                        Case TK.Str : r.Add(DateLiteral(x))
                         Case TK.Temp : r.Add(Raw("tmp_" & x.Text, x.Sp))
-                        Case TK.Var
-                            Dim v As VarInfo = Nothing
-                            If Vars.TryGetValue(x.Up, v) AndAlso v.TypeName = "TABLE" Then
-                                r.Add(Raw(TableVarName(x.Up), x.Sp))
-                            Else
-                                r.Add(New Tok(TK.Var, x.Text.ToLowerInvariant(), x.Sp))
-                            End If
+                        Case TK.Var : r.Add(New Tok(TK.Var, x.Text.ToLowerInvariant(), x.Sp))
                         Case TK.GlobalVar
                             Select Case x.Up
                                 Case "@@ROWCOUNT" : r.Add(Raw("changes()", x.Sp))
-                                Case "@@IDENTITY" : r.Add(Raw("last_insert_rowid()", x.Sp))
                                 Case "@@FETCH_STATUS" : r.Add(New Tok(TK.Var, "@__fetch_status", x.Sp))
-                                Case "@@ERROR", "@@TRANCOUNT" : r.Add(Raw("0", x.Sp))
                                 Case Else : r.Add(x)
                             End Select
                         Case Else : r.Add(x)
@@ -819,43 +681,23 @@ Namespace LORVAVEX.PROCNASA.DataAccess
                 Return r
             End Function
 
-            ' Rewrites the call at s(i) into r; returns the index after it, or -1 to leave it as it is.
-            Private Function MapCall(s As List(Of Tok), i As Integer, r As List(Of Tok)) As Integer
+            ' T-SQL's implicit conversion: a string that is a date in the culture's short pattern becomes the DATETIME text.
+            Private Shared Function DateLiteral(x As Tok) As Tok
+                Dim d As Date, c = CultureInfo.CurrentCulture
+                If Not Date.TryParseExact(StrValue(x), c.DateTimeFormat.ShortDatePattern, c, DateTimeStyles.None, d) Then Return x
+                Return New Tok(TK.Str, "'" & LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.BookStore.DateText(d) & "'", x.Sp)
+            End Function
+
+            ' Rewrites the call at s(i) into r and returns the index after it.
+            Private Shared Function MapCall(s As List(Of Tok), i As Integer, r As List(Of Tok)) As Integer
                 Dim close As Integer, sp = s(i).Sp
                 Dim a = SplitArgs(s, i + 1, close)
                 For k = 0 To a.Count - 1 : a(k) = Map(a(k)) : Next
-                Dim o As List(Of Tok) = Nothing
                 Select Case s(i).Up
-                    Case "ISNULL" : o = CallOf("IFNULL", sp, a)
-                    Case "LEN" : o = CallOf("LENGTH", sp, a)
-                    Case "SUBSTRING" : o = CallOf("substr", sp, a)
-                    Case "GETDATE" : o = New List(Of Tok) From {Raw("datetime('now','localtime')", sp)}
-                    Case "GETUTCDATE" : o = New List(Of Tok) From {Raw("datetime('now')", sp)}
-                    Case "SCOPE_IDENTITY" : o = New List(Of Tok) From {Raw("last_insert_rowid()", sp)}
-                    Case "NEWID" : o = New List(Of Tok) From {Raw("upper(hex(randomblob(16)))", sp)}
-                    Case "CHARINDEX" : If a.Count = 2 Then o = CallOf("instr", sp, New List(Of List(Of Tok)) From {a(1), a(0)})
-                    Case "LEFT" : If a.Count = 2 Then o = CallOf("substr", sp, New List(Of List(Of Tok)) From {a(0), Tokenize("1"), a(1)})
-                    Case "RIGHT"
-                        If a.Count = 2 Then
-                            Dim n = Tokenize("-(") : n.AddRange(a(1)) : n.Add(New Tok(TK.Op, ")", False))
-                            o = CallOf("substr", sp, New List(Of List(Of Tok)) From {a(0), n})
-                        End If
-                    Case "CONVERT"   ' CONVERT(type, expr[, style]) -> CAST(expr AS type); the style is ignored
-                        If a.Count >= 2 Then
-                            o = New List(Of Tok) From {Raw("CAST", sp), New Tok(TK.Op, "(", False)}
-                            o.AddRange(a(1)) : o.AddRange(Tokenize(" AS ")) : o.AddRange(a(0)) : o.Add(New Tok(TK.Op, ")", False))
-                        End If
-                    Case "OBJECT_ID"  ' a literal name; NULL when no such table/view/index exists
-                        If a.Count >= 1 AndAlso a(0).Count = 1 AndAlso a(0)(0).Kind = TK.Str Then
-                            Dim nm = a(0)(0).Text.Trim("'"c).Replace("''", "'")
-                            nm = nm.Substring(nm.LastIndexOf("."c) + 1).Trim("["c, "]"c)
-                            If nm.StartsWith("#") Then nm = "tmp_" & nm.TrimStart("#"c)
-                            o = New List(Of Tok) From {Raw("(SELECT 1 FROM (SELECT name FROM sqlite_master UNION ALL SELECT name FROM sqlite_temp_master) WHERE name = '" &
-                                                           nm.Replace("'", "''") & "' COLLATE NOCASE LIMIT 1)", sp)}
-                        End If
+                    Case "ISNULL" : r.AddRange(CallOf("IFNULL", sp, a))
+                    Case "LEN" : r.AddRange(CallOf("LENGTH", sp, a))
+                    Case "GETDATE" : r.Add(Raw("datetime('now','localtime')", sp))
                 End Select
-                If o Is Nothing Then Return -1
-                r.AddRange(o)
                 Return close + 1
             End Function
 
@@ -888,7 +730,6 @@ Namespace LORVAVEX.PROCNASA.DataAccess
                             lim.AddRange(s.GetRange(i + 1, e - i))
                             lim(1) = New Tok(lim(1).Kind, lim(1).Text, True)
                             pend(depth) = lim : i = e + 1
-                            If i < s.Count AndAlso s(i).IsWord("PERCENT") Then Throw New Exception("TOP ... PERCENT is not supported.")
                         End If
                     End If
                 End While

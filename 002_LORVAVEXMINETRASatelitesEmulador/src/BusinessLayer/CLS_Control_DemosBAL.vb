@@ -1,0 +1,90 @@
+Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects
+Imports LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer
+Imports LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.DataLayer
+Imports LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.EntityObjects
+
+Namespace BusinessLayer
+    ''' <summary>
+    ''' Business layer of the Control_Demos book: the demos generated or requested from this installation.
+    ''' </summary>
+    Public Class CLS_Control_DemosBAL
+        Public Const BookName As String = CLS_Control_DemosDAL.BookName
+        Public Const TemplateVersion As String = "1.0.0.0"
+        Dim Control_DemosDAL As CLS_Control_DemosDAL
+
+        Public Sub New()
+            Control_DemosDAL = New CLS_Control_DemosDAL
+        End Sub
+
+        Public Function GetEntityObject(ByVal Id As Integer) As CLS_Control_DemosInfo
+            Return Control_DemosDAL.GetEntityObject(Id)
+        End Function
+
+        Public Function Delete(ByVal Id As Integer) As Integer
+            Return Control_DemosDAL.Delete(Id)
+        End Function
+
+        Public Function ValidateProjectNameAndCode(ByVal ProjectName As String, ByVal ProjectCode As String, ByVal License As String, ByVal CodigoSeguridad As String) As Boolean
+            Return Control_DemosDAL.ValidateProjectNameAndCode(ProjectName, ProjectCode, License, CodigoSeguridad)
+        End Function
+
+        Public Function Save(ByVal Control_DemosInfo As CLS_Control_DemosInfo) As Integer
+            Try
+                If Control_DemosInfo Is Nothing Then Throw New Exception("No recibí el parámetro correcto para guardar los datos.")
+                If Control_DemosInfo.Id = 0 Then
+                    Control_DemosInfo.Id = Control_DemosDAL.Insert(Control_DemosInfo)
+                Else
+                    Control_DemosDAL.Update(Control_DemosInfo)
+                End If
+                Return Control_DemosInfo.Id
+            Catch ex As Exception
+                Dim msg As String = String.Format("CLS_Control_DemosBAL.Save: {0}", ex.Message)
+                Console.WriteLine(msg)
+                Throw New Exception(msg)
+            End Try
+        End Function
+
+        Public Function GetBookStructure(ByVal AssemblyName As String) As CLS_BookStructure
+            Try
+                Dim BookInf As New CLS_BookInfo With {.Description = BookName, .Name = BookName, .IsForModule = True, .ModuleName = AssemblyName}
+                Dim fields As New CLS_Template_Field_Collection From {
+                    NewField(CLS_Control_DemosInfo.FieldNames.NombreProyectoD, "Nombre Proyecto Demo:", "TEXTO", 500),
+                    NewField(CLS_Control_DemosInfo.FieldNames.NombreProyectoB, "Nombre Proyecto Base:", "TEXTO", 500),
+                    NewField(CLS_Control_DemosInfo.FieldNames.DirectorioDlls, "Directorio Minetra Base:", "TEXTO", 2000),
+                    NewField(CLS_Control_DemosInfo.FieldNames.DB_Server, "Servidor Base:", "TEXTO", 300),
+                    NewField(CLS_Control_DemosInfo.FieldNames.DB_User, "Usuario Base:", "TEXTO", 50),
+                    NewField(CLS_Control_DemosInfo.FieldNames.DB_Pass, "Contraseña Base:", "CLAVE", 200),
+                    NewField(CLS_Control_DemosInfo.FieldNames.Demo_DB_Server, "Servidor Demo:", "TEXTO", 300),
+                    NewField(CLS_Control_DemosInfo.FieldNames.Demo_DB_User, "Usuario Demo:", "TEXTO", 50),
+                    NewField(CLS_Control_DemosInfo.FieldNames.Demo_DB_Pass, "Contraseña Demo:", "CLAVE", 200),
+                    NewField(CLS_Control_DemosInfo.FieldNames.FechaCreacion, "Fecha Creacion", "FECHA", 0),
+                    NewField(CLS_Control_DemosInfo.FieldNames.FechaVencimient, "Fecha Vencimiento", "FECHA", 0),
+                    NewField(CLS_Control_DemosInfo.FieldNames.DB_Ebook_Base, "Direccion backup BD Ebook:", "TEXTO", 500),
+                    NewField(CLS_Control_DemosInfo.FieldNames.DB_Estuder_Base, "Direccion backup Configuracion:", "TEXTO", 500),
+                    NewField(CLS_Control_DemosInfo.FieldNames.DB_Password_Bas, "Direccion backup BD Password:", "TEXTO", 500),
+                    NewField(CLS_Control_DemosInfo.FieldNames.DB_Ebook_Demo, "Nuevo Nombre BD eBook:", "TEXTO", 500),
+                    NewField(CLS_Control_DemosInfo.FieldNames.DB_Estuder_Demo, "Nuevo Nombre BD Configuracion:", "TEXTO", 500),
+                    NewField(CLS_Control_DemosInfo.FieldNames.DB_Password_Dem, "Nuevo Nombre BD Password:", "TEXTO", 500),
+                    NewField(CLS_Control_DemosInfo.FieldNames.Licencia, "Licencia", "TEXTO", 50),
+                    NewField(CLS_Control_DemosInfo.FieldNames.CodigoSeguridad, "Codigo Seguridad", "CLAVE", 200),
+                    NewField(CLS_Control_DemosInfo.FieldNames.Generado, "Generado", "SINO", 0),
+                    NewField(CLS_Control_DemosInfo.FieldNames.ClavedelProyect, "Clave del Proyecto", "TEXTO", 50),
+                    NewField(CLS_Control_DemosInfo.FieldNames.RutaMinetra, "RutaMinetra", "TEXTO", 1000),
+                    NewField(CLS_Control_DemosInfo.FieldNames.Correo, "Correo", "TEXTO", 1000),
+                    NewField(CLS_Control_DemosInfo.FieldNames.IdProject, "IdProject", "NUMERO", 0),
+                    NewField(CLS_Control_DemosInfo.FieldNames.UsuarioDemo, "Usuario", "TEXTO", 50),
+                    NewField(CLS_Control_DemosInfo.FieldNames.PasswordDemo, "Contraseña demo", "TEXTO", 50),
+                    NewField(CLS_Control_DemosInfo.FieldNames.CorreoDemo, "Correo demo", "TEXTO", 200),
+                    NewField(CLS_Control_DemosInfo.FieldNames.Disponible, "Disponible", "SINO", 0),
+                    NewField(CLS_Control_DemosInfo.FieldNames.RequestId, "Id Solicitud", "NUMERO", 0),
+                    NewField(CLS_Control_DemosInfo.FieldNames.AccessLink, "Link de acceso:", "TEXTO", 2000),
+                    NewField(CLS_Control_DemosInfo.FieldNames.UserAD, "Usuario AD:", "TEXTO", 50),
+                    NewField(CLS_Control_DemosInfo.FieldNames.PasswordAD, "Password AD:", "TEXTO", 100)}
+                Dim template As New CLS_Template With {.Description = BookName, .Fields = fields, .Version = TemplateVersion}
+                Return New CLS_BookStructure(AssemblyName, BookInf, "Book para el control de los proyectos demo", template)
+            Catch ex As Exception
+                Throw New Exception(String.Format("CLS_Control_DemosBAL.GetBookStructure : {0}", ex.Message), ex)
+            End Try
+        End Function
+    End Class
+End Namespace
