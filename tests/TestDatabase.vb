@@ -12,7 +12,12 @@ Public Module TestDatabase
         Dim connectionString = SqlHelper.BuildSQLConnectionString(Server, "sa", "secret", "SISTEMA")
         Directory.CreateDirectory(SqlHelper.GetSQLDataDirectory(connectionString))
         File.WriteAllBytes(SqlHelper.DatabasePath(connectionString), New Byte() {})
-        [GLOBAL].CONFIG = New BusinessLayer.CLS_Config99 With {.SystemConnectionString = connectionString, .Server = Server, .Username = "sa", .Password = "secret"}
+        Dim estuder = SqlHelper.BuildSQLConnectionString(Server, "sa", "secret", "ESTUDER")
+        Dim passwords = SqlHelper.BuildSQLConnectionString(Server, "sa", "secret", "PASSWORDS")
+        File.WriteAllBytes(SqlHelper.DatabasePath(estuder), New Byte() {})
+        File.WriteAllBytes(SqlHelper.DatabasePath(passwords), New Byte() {})
+        [GLOBAL].CONFIG = New BusinessLayer.CLS_Config99 With {.SystemConnectionString = connectionString, .EstuderConnectionString = estuder,
+            .PassConnectionString = passwords, .Server = Server, .Username = "sa", .Password = "secret"}
         [GLOBAL].gUsuario = New Classes.CLS_ELEMENTO With {.Login = "ADMIN", .Password = "admin", .Iniciales = "ADM", .Correo = "admin@example.com"}
         Return connectionString
     End Function

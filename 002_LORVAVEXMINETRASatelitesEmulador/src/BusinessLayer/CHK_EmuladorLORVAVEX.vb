@@ -424,7 +424,7 @@ Public Class CHK_EmuladorLORVAVEX
             Dim FixProgramCodes() As DataRow = dtRibbonConfig.Select(String.Format("isnull(ProgramCode,'') = '' and ParentId = {0}", ParentId))
 
             If FixProgramCodes IsNot Nothing AndAlso FixProgramCodes.Length > 0 Then
-                For Each Fix In FixProgramCodes
+                For Each Fix As DataRow In FixProgramCodes
                     ' The rows are changed in the table passed ByRef, so the caller's copy matches
                     ' what the update writes.
                     Fix("ProgramCode") = m_AssemblyName

@@ -1,5 +1,6 @@
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer
+Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.InternalBooks
 Imports LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.DataLayer
 Imports LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.EntityObjects
 
@@ -10,6 +11,10 @@ Namespace BusinessLayer
     Public Class CLS_Control_DemosBAL
         Public Const BookName As String = CLS_Control_DemosDAL.BookName
         Public Const TemplateVersion As String = "1.0.0.0"
+        Public Const m_SubsetCodeControlDemos As String = "SubSetControlDemos"
+        Public Const m_DefaultSubsetCodeControlDemos As String = "SubSetControlDemosDefault"
+        Public Const ViewName As String = "VW_Control_Demos"
+        Public Const TemplateMailName As String = "Simulador: Credenciales de acceso al demo"
         Dim Control_DemosDAL As CLS_Control_DemosDAL
 
         Public Sub New()
@@ -42,6 +47,46 @@ Namespace BusinessLayer
                 Console.WriteLine(msg)
                 Throw New Exception(msg)
             End Try
+        End Function
+
+        Public Function GetOrCreateSubsetControlDemos() As CLS_SubsetInfo
+            Return GetOrCreateSubset(m_SubsetCodeControlDemos, BookName, "Control Proyectos Demo.")
+        End Function
+
+        Public Function GetOrCreateDefaultSubsetControlDemos() As CLS_SubsetInfo
+            Return GetOrCreateSubset(m_DefaultSubsetCodeControlDemos, BookName, "Proyectos Demo.")
+        End Function
+
+        ''' <summary>
+        ''' The buttons of the demos window: each starts Simulador with its option, on the selected demo where the option reads one.
+        ''' </summary>
+        Public Function AddBotonesVisualesToSubsetControlDemos(ByVal SubsetId As Integer) As Boolean
+            AddButton(SubsetId, "Solicitar demo.", "Envía la solicitud de un proyecto demo.", "&USR &PASS SNB", 1, "BtnRequestDemo")
+            AddButton(SubsetId, "Iniciar demo.", "Abre el link de acceso del demo seleccionado.", "&USR &PASS SNC &NUM_DOC", 2, "BtnStartDemo")
+            AddButton(SubsetId, "Eliminar demo.", "Elimina el demo seleccionado.", "&USR &PASS SND &NUM_DOC", 3, "BtnDeleteDemo")
+            AddButton(SubsetId, "Extender vencimiento.", "Extiende la fecha de vencimiento del demo seleccionado.", "&USR &PASS SNE &NUM_DOC", 4, "BtnExtendDemo")
+            AddButton(SubsetId, "Detalles del demo.", "Muestra los datos del demo seleccionado.", "&USR &PASS SNH &NUM_DOC", 5, "BtnDemoDetails")
+            AddButton(SubsetId, "Actualizar demos.", "Actualiza el estado de las solicitudes de demos.", "&USR &PASS SNJ", 6, "BtnUpdateDemos")
+            Return True
+        End Function
+
+        ''' <summary>
+        ''' The view of the live demos with their dates, created when the database lacks it.
+        ''' </summary>
+        Public Sub GetOrCreateViewControlDemos()
+            Dim exists As Object = LORVAVEX.PROCNASA.DataAccess.SqlHelper.ExecuteScalar($"SELECT COUNT(*) FROM sys.views WHERE name = '{ViewName}'", Control_DemosDAL.ConnectionString)
+            If CInt(exists) > 0 Then Return
+            LORVAVEX.PROCNASA.DataAccess.SqlHelper.ExecuteNonQuery($"CREATE VIEW {ViewName} AS SELECT NUM_DOC, NombreProyectoD, NombreProyectoB, Licencia, FechaCreacion, FechaVencimient, Disponible, Generado, AccessLink FROM {Control_DemosDAL.HeaderTableName} WHERE NUM_DOC > 0", Control_DemosDAL.ConnectionString)
+        End Sub
+
+        ''' <summary>
+        ''' The mail template that sends a demo's access credentials, created once.
+        ''' </summary>
+        Public Function CreateTemplateMail() As Integer
+            Dim TemplateBAL As New CLS_EmailTemplate
+            Dim Existing = TemplateBAL.FindBy(New CLS_EmailTemplateInfo With {.Name = TemplateMailName})
+            If Existing.Count > 0 Then Return Existing(0).Id
+            Return TemplateBAL.Save(New CLS_EmailTemplateInfo With {.Name = TemplateMailName})
         End Function
 
         Public Function GetBookStructure(ByVal AssemblyName As String) As CLS_BookStructure

@@ -1,5 +1,6 @@
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer
+Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.InternalBooks
 Imports LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.DataLayer
 Imports LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.EntityObjects
 
@@ -10,6 +11,8 @@ Namespace BusinessLayer
     Public Class CLS_Proyectos_BaseBAL
         Public Const BookName As String = CLS_Proyectos_BaseDAL.BookName
         Public Const TemplateVersion As String = "1.0.0.0"
+        Public Const m_SubsetCodeControlProyectosBase As String = "SubSetControlProyectosBase"
+        Public Const m_SubsetCodeBaseProjects As String = "SubSetBaseProjects"
         Dim Proyectos_BaseDAL As CLS_Proyectos_BaseDAL
 
         Public Sub New()
@@ -26,6 +29,29 @@ Namespace BusinessLayer
 
         Public Function GetorCreateHelpBase() As Integer
             Return Proyectos_BaseDAL.GetorCreateHelpBase()
+        End Function
+
+        Public Function GetOrCreateSubsetControlProyectosBase() As CLS_SubsetInfo
+            Return GetOrCreateSubset(m_SubsetCodeControlProyectosBase, BookName, "Control Proyectos Base.")
+        End Function
+
+        Public Function GetOrCreateSubSetBaseProjects() As CLS_SubsetInfo
+            Return GetOrCreateSubset(m_SubsetCodeBaseProjects, BookName, "Proyectos Base.")
+        End Function
+
+        ''' <summary>
+        ''' The button of the base projects window that brings the base projects from the server (option SNG).
+        ''' </summary>
+        Public Function AddBotonesVisualesToSubsetBaseProjects(ByVal SubsetId As Integer) As Boolean
+            AddButton(SubsetId, "Actualizar proyectos base.", "Trae los proyectos base del servidor.", "&USR &PASS SNG", 1, "BtnUpdateBaseProjects")
+            Return True
+        End Function
+
+        ''' <summary>
+        ''' The help that the base project fields look up is in place.
+        ''' </summary>
+        Public Function VerifyHelpInFields() As Boolean
+            Return GetorCreateHelpBase() > 0
         End Function
 
         Public Function GetBookStructure(ByVal AssemblyName As String) As CLS_BookStructure

@@ -107,17 +107,43 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.BusinessLayer
         End Sub
     End Class
 
-    ''' <summary>Base of a plug-in's table verification: the host calls ExecuteAssemblyBookStructure.</summary>
+    ''' <summary>Base of a plug-in's table verification: the host calls ExecuteAssemblyBookStructure and may listen to ProgressPercent.</summary>
     Public Class CLS_AssemblyStructure
+        Public Event ProgressPercent(percent As Short)
+        Public Property ProgressTable As New PROCNASA.Data.GeneralTables.ProgressTableDataTable
+
         Public Overridable Function GetDefaultBookStruct() As List(Of CLS_BookStructure)
             Return New List(Of CLS_BookStructure)
         End Function
 
-        ''' <summary>Creates or extends every book of GetDefaultBookStruct in the system database; returns 1.</summary>
+        Public Overridable Function GetAssemblyDescription() As String
+            Return String.Empty
+        End Function
+
+        Public Overridable Function GetAssemblyIcon() As System.Drawing.Image
+            Return Nothing
+        End Function
+
+        Public Overridable Function GetAssemblyName() As String
+            Return [GetType]().Name
+        End Function
+
+        Public Overridable Function GetAssemblyUrl() As String
+            Return String.Empty
+        End Function
+
+        ''' <summary>Creates or extends every book of GetDefaultBookStruct in the system database, reporting each in ProgressTable and ProgressPercent; returns 1.</summary>
         Public Overridable Function ExecuteAssemblyBookStructure() As Integer
-            Using conn = BookStore.OpenSystem()
-                For Each bookStructure In GetDefaultBookStruct()
-                    BookStore.CreateOrExtendBook(conn, bookStructure)
+            Dim books = GetDefaultBookStruct()
+            If ProgressTable.Rows.Count = 0 Then ProgressTable.Rows.Add(ProgressTable.NewProgressTableRow())
+            Dim progress = CType(ProgressTable.Rows(0), PROCNASA.Data.GeneralTables.ProgressTableRow)
+            progress.Maximum = books.Count
+            Using conn = DataLayer.BookStore.OpenSystem()
+                For i = 0 To books.Count - 1
+                    progress.Message = $"{GetAssemblyName()}: verificando el libro {books(i).Book.Name}..."
+                    DataLayer.BookStore.CreateOrExtendBook(conn, books(i))
+                    progress.Value = i + 1
+                    RaiseEvent ProgressPercent(CShort((i + 1) * 100 \ books.Count))
                 Next
             End Using
             Return 1

@@ -444,7 +444,7 @@ Namespace LORVAVEX.PROCNASA.DataAccess
                     ElseIf depth = 0 AndAlso cs = 0 AndAlso x.Kind = TK.Word AndAlso StartKw.Contains(x.Up) Then
                         If x.Up = "SET" AndAlso verb = "UPDATE" AndAlso Not setSeen Then
                             setSeen = True
-                        ElseIf x.Up = "SELECT" AndAlso (prev = "UNION" OrElse prev = "ALL" OrElse
+                        ElseIf x.Up = "SELECT" AndAlso (prev = "UNION" OrElse prev = "ALL" OrElse (verb = "CREATE" AndAlso prev = "AS") OrElse
                                                         (verb = "INSERT" AndAlso Not selSeen AndAlso Not valuesSeen)) Then
                             selSeen = True
                         Else
@@ -662,6 +662,11 @@ Namespace LORVAVEX.PROCNASA.DataAccess
                     Dim x = s(i)
                     If x.Kind = TK.Word AndAlso i + 1 < s.Count AndAlso s(i + 1).IsOp("(") AndAlso Array.IndexOf(CallNames, x.Up) >= 0 Then
                         i = MapCall(s, i, r)
+                        Continue While
+                    End If
+                    If x.Up = "SYS" AndAlso i + 2 < s.Count AndAlso s(i + 1).IsOp(".") AndAlso s(i + 2).Up = "VIEWS" Then
+                        r.Add(Raw("(SELECT name FROM sqlite_master WHERE type = 'view')", x.Sp))   ' the catalogue view of views
+                        i += 3
                         Continue While
                     End If
                     Select Case x.Kind

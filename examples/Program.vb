@@ -1,0 +1,34 @@
+Imports LORVAVEX.PROCNASA
+Imports LORVAVEX.PROCNASA.DataAccess
+Imports LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer
+
+''' <summary>
+''' The host's part for the library: reads Lorvavex.sys from the folder given (or the program's folder),
+''' runs the plug-in's table verification and prints the rows it created in each table.
+''' </summary>
+Module Program
+    Function Main(args As String()) As Integer
+        Dim folder = If(args.Length > 0, args(0), AppDomain.CurrentDomain.BaseDirectory)
+        [GLOBAL].CONFIG = New BusinessLayer.CLS_Config99("Lorvavex", folder)
+        [GLOBAL].CONFIG.Read()
+        Dim before = Counts()
+        Dim plugIn As New CHK_EmuladorLORVAVEX
+        AddHandler plugIn.ProgressPercent, Sub(percent) Console.WriteLine($"[PROGRESS]{percent}")
+        Console.WriteLine($"ExecuteAssemblyBookStructure: {plugIn.ExecuteAssemblyBookStructure()}")
+        For Each table In Counts()
+            Console.WriteLine($"{table.Key}: {table.Value - If(before.ContainsKey(table.Key), before(table.Key), 0)} created, {table.Value} in all")
+        Next
+        Return 0
+    End Function
+
+    ''' <summary>Row counts of the tables of the system and configuration databases.</summary>
+    Function Counts() As SortedDictionary(Of String, Integer)
+        Dim result As New SortedDictionary(Of String, Integer)
+        For Each cs In {[GLOBAL].CONFIG.SystemConnectionString, [GLOBAL].CONFIG.EstuderConnectionString}
+            For Each row As DataRow In SqlHelper.ExecuteDatatable("SELECT name FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite%'", cs).Rows
+                result(CStr(row(0))) = CInt(SqlHelper.ExecuteScalar($"SELECT COUNT(*) FROM {row(0)}", cs))
+            Next
+        Next
+        Return result
+    End Function
+End Module
