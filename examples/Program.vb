@@ -4,7 +4,8 @@ Imports LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer
 
 ''' <summary>
 ''' The host's part for the library: reads Lorvavex.sys from the folder given (or the program's folder),
-''' runs the plug-in's table verification and prints the rows it created in each table.
+''' runs the plug-in's table verification and prints the rows it created in each table, then runs the
+''' batch jobs of the demo factory (pending requests, expired demos) and prints their progress.
 ''' </summary>
 Module Program
     Function Main(args As String()) As Integer
@@ -17,6 +18,17 @@ Module Program
         Console.WriteLine($"ExecuteAssemblyBookStructure: {plugIn.ExecuteAssemblyBookStructure()}")
         For Each table In Counts()
             Console.WriteLine($"{table.Key}: {table.Value - If(before.ContainsKey(table.Key), before(table.Key), 0)} created, {table.Value} in all")
+        Next
+        Dim factory As New Process.CLS_FactoryDemos_BAL
+        Dim progress As CLS_FuncionesBAL.SendProgress = Sub(message) Console.WriteLine($"  {message}")
+        For Each job In {New KeyValuePair(Of String, Action)("CreateDemosAuto", Sub() factory.CreateDemosAuto(progress)),
+                         New KeyValuePair(Of String, Action)("DeleteDemosExpired", Sub() factory.DeleteDemosExpired(progress))}
+            Console.WriteLine($"{job.Key}:")
+            Try
+                job.Value.Invoke()
+            Catch ex As Exception
+                Console.WriteLine($"  [ERROR]: {ex.Message}")
+            End Try
         Next
         Return 0
     End Function

@@ -49,5 +49,40 @@ Namespace BusinessLayer
         Public Sub CreateBatEstuder(ByVal Folder As String)
             IO.File.WriteAllText(IO.Path.Combine(Folder, "Estuder.bat"), "@echo off" & vbCrLf & "cd /d ""%~dp0""" & vbCrLf & "start """" ""Estuder.exe""" & vbCrLf)
         End Sub
+        ''' <summary>
+        ''' Names the demo's three databases after the demo and its folder under the demos folder of the configuration.
+        ''' </summary>
+        Public Shared Sub SetNewNamesDatabaseDemo(ByRef Demo As CLS_Control_DemosInfo)
+            Dim Config As CLS_Config_EmuladorInfo = New CLS_Config_EmuladorBAL().LoadGeneralConfiguracion()
+            Dim Name As String = Demo.NombreProyectoD.Trim.Replace(" ", "")
+            Demo.DB_Ebook_Demo = $"{Name}_Ebook"
+            Demo.DB_Estuder_Demo = $"{Name}_Estuder"
+            Demo.DB_Password_Dem = $"{Name}_Password"
+            Dim DemosFolder As String = If(Config.RutaDefaultDemo, String.Empty)
+            If Not DemosFolder.EndsWith("\") Then DemosFolder &= "\"
+            Demo.RutaMinetra = $"{DemosFolder}Minetra_{Name}\"
+        End Sub
+
+        ''' <summary>
+        ''' Copies the Source folder with all it holds into Target.
+        ''' </summary>
+        Public Shared Sub CopyFiles(ByVal Source As String, ByVal Target As String)
+            CopyFiles(Source, Target, Nothing)
+        End Sub
+
+        ''' <summary>
+        ''' Copies the Source folder with all it holds into Target, reporting each file copied.
+        ''' </summary>
+        Public Shared Sub CopyFiles(ByVal Source As String, ByVal Target As String, ByVal Progress As SendProgress)
+            IO.Directory.CreateDirectory(Target)
+            For Each Folder As String In IO.Directory.GetDirectories(Source, "*", IO.SearchOption.AllDirectories)
+                IO.Directory.CreateDirectory(IO.Path.Combine(Target, Folder.Substring(Source.Length).TrimStart(IO.Path.DirectorySeparatorChar, "\"c)))
+            Next
+            For Each File As String In IO.Directory.GetFiles(Source, "*", IO.SearchOption.AllDirectories)
+                Dim Relative As String = File.Substring(Source.Length).TrimStart(IO.Path.DirectorySeparatorChar, "\"c)
+                IO.File.Copy(File, IO.Path.Combine(Target, Relative), True)
+                If Progress IsNot Nothing Then Progress.Invoke($"Copiando {Relative}...")
+            Next
+        End Sub
     End Class
 End Namespace
