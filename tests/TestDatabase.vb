@@ -56,6 +56,23 @@ Public Module TestDatabase
         Return texts
     End Function
 
+    ''' <summary>
+    ''' Applies the library's settings of Tests.dll.config (the web service stand-in's URL): Mono's settings
+    ''' provider reads only the entry program's config file, which a test run does not have.
+    ''' </summary>
+    Private SettingsApplied As Boolean
+
+    Public Sub UseConfiguredSettings()
+        If SettingsApplied Then Return
+        SettingsApplied = True
+        Dim section = CType(Configuration.ConfigurationManager.GetSection("applicationSettings/LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.My.MySettings"), Configuration.ClientSettingsSection)
+        Dim settingsType = GetType(CLS_SimuladorWebService_BAL).Assembly.GetType("LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.My.MySettings")
+        Dim settings = CType(settingsType.GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase)
+        For Each setting As Configuration.SettingElement In section.Settings
+            settings(setting.Name) = setting.Value.ValueXml.InnerText
+        Next
+    End Sub
+
     Public Function Query(sql As String) As DataTable
         Return SqlHelper.ExecuteDatatable(sql, [GLOBAL].CONFIG.SystemConnectionString)
     End Function

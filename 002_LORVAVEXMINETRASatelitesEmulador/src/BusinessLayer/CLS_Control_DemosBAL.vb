@@ -89,6 +89,30 @@ Namespace BusinessLayer
             Return TemplateBAL.Save(New CLS_EmailTemplateInfo With {.Name = TemplateMailName})
         End Function
 
+        ''' <summary>
+        ''' Takes the state of the requests of this installation's licence from the web service into the local
+        ''' demos whose RequestId is the request's Id there: availability, generated flag, dates, link and AD credentials.
+        ''' </summary>
+        Public Function UpdateRequestDemos() As Boolean
+            Using Service As SimuladorWS.Service = CLS_SimuladorWebService_BAL.NewService()
+                For Each Request As SimuladorWS.CLS_Control_DemosInfo In Service.GetDemos(LORVAVEX.PROCNASA.[GLOBAL].CONFIG.LicenseSerial)
+                    Dim Local As CLS_Control_DemosInfo = Control_DemosDAL.GetDemoByRequestId(Request.Id)
+                    If Local Is Nothing Then Continue For
+                    With Local
+                        .Disponible = Request.Disponible
+                        .Generado = Request.Generado
+                        .FechaCreacion = Request.FechaCreacion
+                        .FechaVencimient = Request.FechaVencimient
+                        .AccessLink = Request.AccessLink
+                        .UserAD = Request.UserAD
+                        .PasswordAD = Request.PasswordAD
+                    End With
+                    Save(Local)
+                Next
+            End Using
+            Return True
+        End Function
+
         Public Function GetBookStructure(ByVal AssemblyName As String) As CLS_BookStructure
             Try
                 Dim BookInf As New CLS_BookInfo With {.Description = BookName, .Name = BookName, .IsForModule = True, .ModuleName = AssemblyName}

@@ -54,6 +54,27 @@ Namespace BusinessLayer
             Return GetorCreateHelpBase() > 0
         End Function
 
+        ''' <summary>
+        ''' Takes the web service's base projects with their products into the local book: a project whose
+        ''' name the book holds is updated, any other is added.
+        ''' </summary>
+        Public Function UpdateBaseProjects() As Boolean
+            Using Service As SimuladorWS.Service = CLS_SimuladorWebService_BAL.NewService()
+                For Each ServerProject As SimuladorWS.CLS_Proyectos_BaseInfo In Service.GetBaseProjects()
+                    Dim Project = CLS_SimuladorWebService_BAL.CopyTo(Of CLS_Proyectos_BaseInfo)(ServerProject)
+                    Project.Detalle = If(ServerProject.Detalle, {}).Select(Function(d) New CLS_Proyectos_BaseDETInfo With {.Productos = d.Productos}).ToList()
+                    Dim Local As CLS_Proyectos_BaseInfo = Proyectos_BaseDAL.GetByName(Project.NombreProyectoB)
+                    If Local Is Nothing Then
+                        Proyectos_BaseDAL.Insert(Project)
+                    Else
+                        Project.Id = Local.Id
+                        Proyectos_BaseDAL.Update(Project)
+                    End If
+                Next
+            End Using
+            Return True
+        End Function
+
         Public Function GetBookStructure(ByVal AssemblyName As String) As CLS_BookStructure
             Try
                 Dim BookInf As New CLS_BookInfo With {.Description = BookName, .Name = BookName, .IsForModule = True, .ModuleName = AssemblyName}

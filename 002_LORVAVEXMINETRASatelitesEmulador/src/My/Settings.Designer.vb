@@ -53,6 +53,24 @@ Namespace My
                 Return CType(Me("EmuladorLORVAVEXCore_v1_0_0_10_SimuladorWS_Service"),String)
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("simulador")>  _
+        Public ReadOnly Property SimuladorWS_Username() As String
+            Get
+                Return CType(Me("SimuladorWS_Username"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public ReadOnly Property SimuladorWS_Password() As String
+            Get
+                Return CType(Me("SimuladorWS_Password"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
