@@ -47,9 +47,10 @@ Public Class LicenceCheckTests
                     Throws.Exception.With.Message.EqualTo("RestoreProjectDatabases: El proyecto ya ha sido creado."))
         Assert.That(New CLS_Control_DemosBAL().GetEntityObject(pending).Generado, [Is].False)
 
-        Dim shown = DismissMessageBoxes()
-        DAL.NewDemo(SplashScreenManager.Default, 0, CLS_Enum.OriginType.Cliente)
-        Assert.That(shown.Single(), Does.EndWith("Crear"))
+        Using dialogs As New DialogWatcher
+            DAL.NewDemo(SplashScreenManager.Default, 0, CLS_Enum.OriginType.Cliente)
+            Assert.That(dialogs.Shown, [Is].EqualTo({"Proceso cancelado"}))
+        End Using
         Assert.That(New CLS_Control_DemosBAL().GetEntityObject(pending).Generado, [Is].False)
     End Sub
 

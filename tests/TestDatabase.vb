@@ -42,20 +42,6 @@ Public Module TestDatabase
                     New CLS_RequestDemos_BAL().GetBookStructure("EmuladorLORVAVEXCore"), New CLS_Proyectos_BaseBAL().GetBookStructure("EmuladorLORVAVEXCore"))
     End Sub
 
-    ''' <summary>Closes every message box that the code under test opens, after it has shown; returns their texts.</summary>
-    Public Function DismissMessageBoxes() As List(Of String)
-        Dim texts As New List(Of String)
-        Dim timer As New Windows.Forms.Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   For Each box In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
-                                       texts.Add(String.Join(" ", box.Controls.Cast(Of Windows.Forms.Control).Select(Function(c) c.Text)) & box.Text)
-                                       box.Close()
-                                   Next
-                               End Sub
-        timer.Start()
-        Return texts
-    End Function
-
     ''' <summary>
     ''' Applies the library's settings of Tests.dll.config (the web service stand-in's URL): Mono's settings
     ''' provider reads only the entry program's config file, which a test run does not have.

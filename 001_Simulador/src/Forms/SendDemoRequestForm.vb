@@ -173,8 +173,8 @@ Public Class SendDemoRequestForm
                 DemoInfo.CodigoSeguridad = DefaultValue
                 DemoInfo.IdProject = 0
                 DemoInfo.RutaMinetra = DefaultValue
-                DemoInfo.UsuarioDemo = GLOBAL.gUsuario.Iniciales
-                DemoInfo.PasswordDemo = GLOBAL.gUsuario.Password
+                DemoInfo.UsuarioDemo = gUsuario.Iniciales
+                DemoInfo.PasswordDemo = gUsuario.Password
                 DemoInfo.Correo = gUsuario.Correo
                 Me.UserTextEdit.Text = DemoInfo.UsuarioDemo
                 Me.EmailTextEdit.Text = DemoInfo.Correo

@@ -33,6 +33,29 @@ Namespace BusinessLayer
             Return Control_DemosDAL.ValidateProjectNameAndCode(ProjectName, ProjectCode, License, CodigoSeguridad)
         End Function
 
+        ''' <summary>
+        ''' Opens the demo's access link when the demo is available; otherwise says it is not available yet.
+        ''' </summary>
+        Public Sub StartDemo(ByVal Id As Integer)
+            Dim Demo As CLS_Control_DemosInfo = GetEntityObject(Id)
+            If Demo.Disponible AndAlso Not String.IsNullOrWhiteSpace(Demo.AccessLink) Then
+                System.Diagnostics.Process.Start(Demo.AccessLink)
+            Else
+                MessageBox.Show(String.Format("El demo [{0}] aún no está disponible.", Demo.NombreProyectoD), "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End If
+        End Sub
+
+        ''' <summary>
+        ''' Moves the demo's expiry date on by the days that its creation gives, and saves it; returns the new date.
+        ''' </summary>
+        Public Function ExtendDate(ByVal Id As Integer) As Date
+            Const MAX_DAYS As Integer = 30
+            Dim Demo As CLS_Control_DemosInfo = GetEntityObject(Id)
+            Demo.FechaVencimient = Demo.FechaVencimient.AddDays(MAX_DAYS)
+            Save(Demo)
+            Return Demo.FechaVencimient
+        End Function
+
         Public Function Save(ByVal Control_DemosInfo As CLS_Control_DemosInfo) As Integer
             Try
                 If Control_DemosInfo Is Nothing Then Throw New Exception("No recibí el parámetro correcto para guardar los datos.")

@@ -61,12 +61,12 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer
         Public Function InsertinBook(bookName As String, header As List(Of CLS_FieldValues), details As List(Of List(Of CLS_FieldValues)), connectionString As String) As Integer
             Using conn = BookStore.Open(connectionString), tr = conn.BeginTransaction()
                 Dim book = BookStore.FindBook(conn, bookName)
-                Dim numDoc As Integer = CInt(BookStore.Scalar(conn, $"SELECT MAX(IFNULL((SELECT MAX(ABS(NUM_DOC)) FROM {book.HeaderTableName}), 0), @p0) + 1", book.ActualFolio))
+                Dim numDoc As Integer = CInt(BookStore.Scalar(conn, $"SELECT MAX(IFNULL((SELECT MAX(ABS(NUM_DOC)) FROM {book.HeaderTableName}), 0) + 1, @p0)", book.ActualFolio))
                 Dim fields As New List(Of CLS_FieldValues) From {New CLS_FieldValues("NUM_DOC", numDoc), New CLS_FieldValues("USUARIO", If(PROCNASA.GLOBAL.gUsuario?.Iniciales, "")), New CLS_FieldValues("FHA_ALTA", Now)}
                 fields.AddRange(header)
                 BookStore.InsertRow(conn, book.HeaderTableName, fields)
                 WriteDetails(conn, book, numDoc, details)
-                BookStore.Execute(conn, "UPDATE dbBooks SET ActualFolio = @p0 WHERE Id = @p1", numDoc, book.Id)
+                BookStore.Execute(conn, "UPDATE dbBooks SET ActualFolio = @p0 WHERE Id = @p1", numDoc + 1, book.Id)
                 tr.Commit()
                 Return numDoc
             End Using
@@ -102,7 +102,7 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer
     Friend Module BookStore
         Private Const Catalogue As String =
             "CREATE TABLE IF NOT EXISTS dbBooks (Id INTEGER PRIMARY KEY AUTOINCREMENT, Name NVARCHAR(200), Description NVARCHAR(500), " &
-            "HeaderTableName NVARCHAR(200), DetailTableName NVARCHAR(200), IsForModule BIT, ModuleName NVARCHAR(200), ActualFolio INT DEFAULT 0, TemplateVersion NVARCHAR(50));" &
+            "HeaderTableName NVARCHAR(200), DetailTableName NVARCHAR(200), IsForModule BIT, ModuleName NVARCHAR(200), ActualFolio INT DEFAULT 1, TemplateVersion NVARCHAR(50));" &
             "CREATE TABLE IF NOT EXISTS dbTemplateFields (Id INTEGER PRIMARY KEY AUTOINCREMENT, BookId INT, FieldName NVARCHAR(200), Description NVARCHAR(500), " &
             "FieldType NVARCHAR(20), Length INT, SectionType NVARCHAR(1), TabIndex INT, Hide BIT, Read_Only BIT, isPassword BIT, isMandatory BIT, DefaultValue NVARCHAR(500));"
 
@@ -202,6 +202,20 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer
                 .ActualFolio = CInt(r("ActualFolio"))}
         End Function
 
+        ''' <summary>The name of the book with this Id in the system database.</summary>
+        Function BookName(bookId As Integer) As String
+            Using conn = OpenSystem()
+                Return CStr(Scalar(conn, "SELECT Name FROM dbBooks WHERE Id = @p0", bookId))
+            End Using
+        End Function
+
+        ''' <summary>The header fields of the book's template, in tab order.</summary>
+        Function TemplateFields(bookId As Integer) As DataTable
+            Using conn = OpenSystem()
+                Return Query(conn, "SELECT * FROM dbTemplateFields WHERE BookId = @p0 AND SectionType = 'E' ORDER BY TabIndex, Id", bookId)
+            End Using
+        End Function
+
         Function ColumnType(field As CLS_Template_Fields) As String
             Select Case field.FieldType
                 Case "NUMERO" : Return "FLOAT"
@@ -218,7 +232,7 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer
             Dim headerFields = fields.Where(Function(f) f.SectionType <> "D"c).ToList()
             Dim detailFields = fields.Where(Function(f) f.SectionType = "D"c).ToList()
             If CInt(Scalar(conn, "SELECT COUNT(*) FROM dbBooks WHERE Name = @p0 COLLATE NOCASE", info.Name)) = 0 Then
-                Execute(conn, "INSERT INTO dbBooks (Name, Description, HeaderTableName, DetailTableName, IsForModule, ModuleName, ActualFolio) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, 0)",
+                Execute(conn, "INSERT INTO dbBooks (Name, Description, HeaderTableName, DetailTableName, IsForModule, ModuleName, ActualFolio) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, 1)",
                         info.Name, info.Description, "BK_" & info.Name, If(detailFields.Count > 0, "BK_" & info.Name & "_DET", ""), If(info.IsForModule, 1, 0), info.ModuleName)
             End If
             Dim book = FindBook(conn, info.Name)

@@ -24,8 +24,11 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.EntityObjects.InternalBooks
         Public Property Processes As List(Of CLS_SubsetProcessInfo)
     End Class
 
+    ''' <summary>A process that a subset window offers.</summary>
     Public Class CLS_SubsetProcessInfo
         Public Property Id As Integer
+        Public Property SubsetId As Integer
+        Public Property Name As String
     End Class
 
     Public Class CLS_OptionTypeInfo
@@ -79,6 +82,10 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.BusinessLayer.InternalBooks
 
         Public Function Save(subset As CLS_SubsetInfo) As Integer
             Return RecordStore.Save(PROCNASA.[GLOBAL].CONFIG.SystemConnectionString, TableName, subset)
+        End Function
+
+        Public Function GetSubsetProcessList(subsetId As Integer) As List(Of CLS_SubsetProcessInfo)
+            Return RecordStore.FindBy(PROCNASA.[GLOBAL].CONFIG.SystemConnectionString, "dbSubsetProcesses", New CLS_SubsetProcessInfo With {.SubsetId = subsetId})
         End Function
     End Class
 
