@@ -1,5 +1,6 @@
 Imports LORVAVEX.PROCNASA
 Imports LORVAVEX.PROCNASA.DataAccess
+Imports LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore
 Imports LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer
 
 ''' <summary>
@@ -30,8 +31,30 @@ Module Program
                 Console.WriteLine($"  [ERROR]: {ex.Message}")
             End Try
         Next
+        If args.Contains("wizards") Then OpenWizards()
         Return 0
     End Function
+
+    ''' <summary>
+    ''' The caller's part for the two wizard dialogs (with the argument "wizards"): the logged-in user is the first
+    ''' user; DemoProjectWizardForm requests a demo, DemoWizardForm (once for each user type) hands its demo to NewDemo.
+    ''' </summary>
+    Sub OpenWizards()
+        [GLOBAL].gUsuario = Classes.CLS_USUARIO.GetFirstUser()
+        Using projectWizard As New Global.Simulador.Forms.DemoProjectWizardForm With {.TipoUsuario = EntityObjects.CLS_Enum.OriginType.Cliente}
+            projectWizard.ShowDialog()
+            Console.WriteLine($"DemoProjectWizardForm: IdDemo {projectWizard.IdDemo}")
+        End Using
+        For Each userType In {EntityObjects.CLS_Enum.OriginType.Administrador, EntityObjects.CLS_Enum.OriginType.Cliente}
+            Using wizard As New Global.Simulador.Forms.DemoWizardForm With {.TipoUsuario = userType}
+                wizard.ShowDialog()
+                Console.WriteLine($"DemoWizardForm ({userType}): IdDemo {wizard.IdDemo}")
+                DevExpress.XtraSplashScreen.SplashScreenManager.ShowForm(Nothing, GetType(LORVAVEX.MINETRA.WinForms.WaitForm1), True, True, False)
+                Call New DataLayer.CLS_Control_DemosDAL().NewDemo(DevExpress.XtraSplashScreen.SplashScreenManager.Default, wizard.IdDemo, wizard.TipoUsuario)
+                DevExpress.XtraSplashScreen.SplashScreenManager.Default.CloseWaitForm()
+            End Using
+        Next
+    End Sub
 
     ''' <summary>Row counts of the tables of the system and configuration databases.</summary>
     Function Counts() As SortedDictionary(Of String, Integer)

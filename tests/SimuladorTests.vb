@@ -35,11 +35,11 @@ Public Class SimuladorTests
             .Disponible = available, .FechaCreacion = Today, .FechaVencimient = Today.AddDays(30), .Correo = "ana@example.com", .ClavedelProyect = name & "K"})
     End Function
 
-    Private Shared Function Find(Of T As Control)(parent As Control) As List(Of T)
+    Friend Shared Function Find(Of T As Control)(parent As Control) As List(Of T)
         Return parent.Controls.Cast(Of Control).SelectMany(Function(c) If(TypeOf c Is T, {CType(c, T)}, New T() {}).Concat(Find(Of T)(c))).ToList()
     End Function
 
-    Private Shared Function Named(parent As Control, name As String) As Control
+    Friend Shared Function Named(parent As Control, name As String) As Control
         Return parent.Controls.Find(name, True).Single()
     End Function
 

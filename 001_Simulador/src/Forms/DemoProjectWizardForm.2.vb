@@ -66,7 +66,7 @@ Partial Public Class DemoProjectWizardForm
 
         ' For Client users, the base server, user and password fields are hidden, along with the
         ' path fields and the project id.
-        If m_TipoUsuario = CLS_Enum.OriginType.Client Then
+        If m_TipoUsuario = CLS_Enum.OriginType.Cliente Then
             BaseServerLayoutControlItem.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
             BaseUserLayoutControlItem.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
             BasePasswordLayoutControlItem.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
@@ -238,7 +238,7 @@ Partial Public Class DemoProjectWizardForm
             ' Only Internal users must supply the base server, user and password. Every other
             ' type, including Client, goes through the Else branch, which skips those three checks
             ' but otherwise asks for the same fields.
-            If m_TipoUsuario = CLS_Enum.OriginType.Internal Then
+            If m_TipoUsuario = CLS_Enum.OriginType.Administrador Then
                 If String.IsNullOrEmpty(TextEditDirMinetraBase.Text) Then
                     MessageBox.Show("Falta definir el directorio minetra base.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Return False

@@ -69,6 +69,7 @@ Partial Public Class DemoWizardForm
 
                 If ValidateProjectDemo() = False Then
                     e.Valid = False
+                    Return
                 End If
 
                 If ControlDemoBAL.ValidateProjectNameAndCode(TextEditNombreProyDemo.Text, TextEditCveProyecto.Text, TextEditLicencia.Text, TextEditCodSeg.Text) = False Then
