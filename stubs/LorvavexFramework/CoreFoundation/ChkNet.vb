@@ -154,7 +154,7 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.Chk_Net.BusinessLayer
         End Sub
 
         Public Sub PassDatabaseVerification(connectionString As String)
-            RecordStore.FindBy(connectionString, Classes.CLS_USUARIO.TableName, New Classes.CLS_ELEMENTO With {.Id = -1})
+            RecordStore.Open(connectionString, Classes.CLS_USUARIO.TableName, GetType(Classes.CLS_ELEMENTO)).Dispose()
         End Sub
 
         Public Sub FinaleBookVerificationStruct(connectionString As String)

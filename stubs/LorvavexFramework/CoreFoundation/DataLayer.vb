@@ -192,9 +192,13 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer
             Execute(conn, $"INSERT INTO {table} ({names}) VALUES ({marks})", Values(conn, table, fields))
         End Sub
 
-        Function FindBook(conn As SqliteConnection, bookName As String) As CLS_BookInfo
+        ''' <summary>The catalogue entry of the book; when it does not exist, Nothing or (required) an error.</summary>
+        Function FindBook(conn As SqliteConnection, bookName As String, Optional required As Boolean = True) As CLS_BookInfo
             Dim dt = Query(conn, "SELECT * FROM dbBooks WHERE Name = @p0 COLLATE NOCASE", bookName)
-            If dt.Rows.Count = 0 Then Throw New Exception($"El libro {bookName} no existe.")
+            If dt.Rows.Count = 0 Then
+                If required Then Throw New Exception($"El libro {bookName} no existe.")
+                Return Nothing
+            End If
             Dim r = dt.Rows(0)
             Return New CLS_BookInfo With {.Id = CInt(r("Id")), .Name = CStr(r("Name")), .Description = r("Description").ToString(),
                 .HeaderTableName = CStr(r("HeaderTableName")), .DetailTableName = r("DetailTableName").ToString(),
@@ -252,11 +256,11 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer
 
         Private Sub EnsureTable(conn As SqliteConnection, table As String, baseColumns As String, fields As List(Of CLS_Template_Fields))
             Execute(conn, $"CREATE TABLE IF NOT EXISTS {table} ({baseColumns})")
-            Dim existing = Query(conn, $"PRAGMA table_info({table})").Rows.Cast(Of DataRow).Select(Function(r) CStr(r("name")).ToUpperInvariant()).ToList()
+            Dim existing = ColumnTypes(conn, table)
             For Each f In fields
-                If Not existing.Contains(f.FieldName.ToUpperInvariant()) Then
+                If Not existing.ContainsKey(f.FieldName) Then
                     Execute(conn, $"ALTER TABLE {table} ADD COLUMN [{f.FieldName}] {ColumnType(f)}")
-                    existing.Add(f.FieldName.ToUpperInvariant())
+                    existing(f.FieldName) = ColumnType(f)
                 End If
             Next
         End Sub

@@ -20,11 +20,12 @@ Namespace LORVAVEX.MINETRA.CoreFoundation
             Return "INT"
         End Function
 
-        Private Function Open(connectionString As String, table As String, type As Type) As SqliteConnection
+        ''' <summary>Opens the database with the record class's table in it, adding the table or the columns it lacks.</summary>
+        Function Open(connectionString As String, table As String, type As Type) As SqliteConnection
             Dim conn = SqlHelper.OpenConnection(connectionString)
             eBOOK.DataLayer.BookStore.Execute(conn, $"CREATE TABLE IF NOT EXISTS {table} (Id INTEGER PRIMARY KEY AUTOINCREMENT)")
-            Dim existing = eBOOK.DataLayer.BookStore.Query(conn, $"SELECT name FROM pragma_table_info('{table}')").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).ToUpperInvariant()).ToList()
-            For Each p In Columns(type).Where(Function(c) Not existing.Contains(c.Name.ToUpperInvariant()))
+            Dim existing = eBOOK.DataLayer.BookStore.ColumnTypes(conn, table)
+            For Each p In Columns(type).Where(Function(c) Not existing.ContainsKey(c.Name))
                 eBOOK.DataLayer.BookStore.Execute(conn, $"ALTER TABLE {table} ADD COLUMN [{p.Name}] {SqlType(p.PropertyType)}")
             Next
             Return conn

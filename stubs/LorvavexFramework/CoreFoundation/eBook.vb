@@ -66,11 +66,7 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.BusinessLayer
         ''' <summary>The catalogue entry of a book, or Nothing when the book does not exist.</summary>
         Public Function GetBook(bookName As String) As CLS_BookInfo
             Using conn = BookStore.OpenSystem()
-                Try
-                    Return BookStore.FindBook(conn, bookName)
-                Catch ex As Exception When ex.Message.StartsWith("El libro")
-                    Return Nothing
-                End Try
+                Return BookStore.FindBook(conn, bookName, required:=False)
             End Using
         End Function
 
