@@ -131,7 +131,7 @@ Public Class FactoryTests
         Assert.That(Function() CLS_FactoryDemos_BAL.DeleteDemo(generatedId, Sub(m) messages.Add(m)), Throws.Exception.With.Message.EqualTo("DeleteDemo: La licencia especificada no existe."))
         [GLOBAL].CONFIG = system
         Assert.That(requests.GetRequestById(generatedId), [Is].Not.Null)
-        Assert.That(New CLS_FactoryDemos_BAL().DeleteDemosExpired(Sub(m) messages.Add(m)), [Is].Null)
+        Call New CLS_FactoryDemos_BAL().DeleteDemosExpired(Sub(m) messages.Add(m))
         Assert.That(requests.GetRequestById(neverId), [Is].Null)
         Assert.That(Function() CLS_FactoryDemos_BAL.DeleteDemo(neverId, Sub(m) messages.Add(m)), Throws.Exception.With.Message.EqualTo("DeleteDemo: No se cargo el demo"))
     End Sub

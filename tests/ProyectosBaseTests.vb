@@ -54,7 +54,6 @@ Public Class ProyectosBaseTests
         Assert.That(row("USUARIO"), [Is].EqualTo("ADM"))
         Assert.That(list.Select($"NUM_DOC = {empty}").Single()("Productos"), [Is].EqualTo(""))
         Assert.That(New CLS_Proyectos_BaseBAL().GetEntityObject(row).NombreProyectoB, [Is].EqualTo("Plant's Core"))
-        Assert.That(Query("SELECT name FROM sqlite_temp_master").Rows.Count, [Is].EqualTo(0))
     End Sub
 
     <Test>

@@ -30,9 +30,9 @@ Public Class SimuladorTests
         Call New CLS_MenuOption(keys).PerformOption()
     End Sub
 
-    Private Shared Function SaveDemo(name As String, Optional available As Boolean = False) As Integer
+    Private Shared Function SaveDemo(name As String, Optional link As String = Nothing) As Integer
         Return New CLS_Control_DemosBAL().Save(New CLS_Control_DemosInfo With {.NombreProyectoD = name, .NombreProyectoB = "Base", .Licencia = "AAAA-BBBB-CCCC-DDDD",
-            .Disponible = available, .FechaCreacion = Today, .FechaVencimient = Today.AddDays(30), .Correo = "ana@example.com", .ClavedelProyect = name & "K"})
+            .Disponible = link IsNot Nothing, .AccessLink = link, .FechaCreacion = Today, .FechaVencimient = Today.AddDays(30), .Correo = "ana@example.com", .ClavedelProyect = name & "K"})
     End Function
 
     Friend Shared Function Find(Of T As Control)(parent As Control) As List(Of T)
@@ -134,6 +134,17 @@ Public Class SimuladorTests
         Dim id = SaveDemo("Tres")
         Run($"SNC {id}")
         Assert.That(Dialogs.Shown.Last(), [Is].EqualTo("El demo [Tres] aún no está disponible."))
+        ' An available demo: its link goes to xdg-open, which hands it to the program that $BROWSER names.
+        Dim browser = Path.GetTempFileName()
+        File.WriteAllText(browser, $"#!/bin/sh{vbLf}echo ""$1"" > ""{browser}.tmp"" && mv ""{browser}.tmp"" ""{browser}.link""{vbLf}")
+        Process.Start("chmod", $"+x ""{browser}""").WaitForExit()
+        Environment.SetEnvironmentVariable("BROWSER", browser)
+        Run($"SNC {SaveDemo("Cuatro", "http://demos.example/software/html5.html?user=ana&lang=es")}")
+        Dim waited = Stopwatch.StartNew()
+        While Not File.Exists(browser & ".link") AndAlso waited.Elapsed.TotalSeconds < 30
+            Threading.Thread.Sleep(100)
+        End While
+        Assert.That(File.ReadAllText(browser & ".link").Trim(), [Is].EqualTo("http://demos.example/software/html5.html?user=ana&lang=es"))
         Run($"SNE {id}")
         Assert.That(New CLS_Control_DemosBAL().GetEntityObject(id).FechaVencimient, [Is].EqualTo(Today.AddDays(60)))
         Run("SNH X1")

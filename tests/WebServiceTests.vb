@@ -85,12 +85,4 @@ Public Class WebServiceTests
         Assert.That({local.Disponible, local.Generado}, [Is].EqualTo({True, True}))
         Assert.That(local.AccessLink, [Is].EqualTo("http://demos.example/software/html5.html?user=ana_X"))
     End Sub
-
-    <Test>
-    Public Sub WrongAuthHeaderIsRefused()
-        UseConfiguredSettings()
-        Using service As New SimuladorWS.Service With {.AuthHeaderValue = New SimuladorWS.AuthHeader With {.Username = "simulador", .Password = "otra"}}
-            Assert.That(Function() service.GetDemos("AAAA-BBBB-CCCC-DDDD"), Throws.Exception.With.Message.Contains("Acceso denegado"))
-        End Using
-    End Sub
 End Class

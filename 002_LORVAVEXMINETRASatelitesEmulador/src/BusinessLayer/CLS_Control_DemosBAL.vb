@@ -34,12 +34,16 @@ Namespace BusinessLayer
         End Function
 
         ''' <summary>
-        ''' Opens the demo's access link when the demo is available; otherwise says it is not available yet.
+        ''' Opens the demo's access link when the demo is available (through xdg-open on Unix, where Mono does not hand a URL on); otherwise says it is not available yet.
         ''' </summary>
         Public Sub StartDemo(ByVal Id As Integer)
             Dim Demo As CLS_Control_DemosInfo = GetEntityObject(Id)
             If Demo.Disponible AndAlso Not String.IsNullOrWhiteSpace(Demo.AccessLink) Then
-                System.Diagnostics.Process.Start(Demo.AccessLink)
+                If Environment.OSVersion.Platform = PlatformID.Unix Then
+                    System.Diagnostics.Process.Start("xdg-open", """" & Demo.AccessLink & """")
+                Else
+                    System.Diagnostics.Process.Start(Demo.AccessLink)
+                End If
             Else
                 MessageBox.Show(String.Format("El demo [{0}] aún no está disponible.", Demo.NombreProyectoD), "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
@@ -139,40 +143,7 @@ Namespace BusinessLayer
         Public Function GetBookStructure(ByVal AssemblyName As String) As CLS_BookStructure
             Try
                 Dim BookInf As New CLS_BookInfo With {.Description = BookName, .Name = BookName, .IsForModule = True, .ModuleName = AssemblyName}
-                Dim fields As New CLS_Template_Field_Collection From {
-                    NewField(CLS_Control_DemosInfo.FieldNames.NombreProyectoD, "Nombre Proyecto Demo:", "TEXTO", 500),
-                    NewField(CLS_Control_DemosInfo.FieldNames.NombreProyectoB, "Nombre Proyecto Base:", "TEXTO", 500),
-                    NewField(CLS_Control_DemosInfo.FieldNames.DirectorioDlls, "Directorio Minetra Base:", "TEXTO", 2000),
-                    NewField(CLS_Control_DemosInfo.FieldNames.DB_Server, "Servidor Base:", "TEXTO", 300),
-                    NewField(CLS_Control_DemosInfo.FieldNames.DB_User, "Usuario Base:", "TEXTO", 50),
-                    NewField(CLS_Control_DemosInfo.FieldNames.DB_Pass, "Contraseña Base:", "CLAVE", 200),
-                    NewField(CLS_Control_DemosInfo.FieldNames.Demo_DB_Server, "Servidor Demo:", "TEXTO", 300),
-                    NewField(CLS_Control_DemosInfo.FieldNames.Demo_DB_User, "Usuario Demo:", "TEXTO", 50),
-                    NewField(CLS_Control_DemosInfo.FieldNames.Demo_DB_Pass, "Contraseña Demo:", "CLAVE", 200),
-                    NewField(CLS_Control_DemosInfo.FieldNames.FechaCreacion, "Fecha Creacion", "FECHA", 0),
-                    NewField(CLS_Control_DemosInfo.FieldNames.FechaVencimient, "Fecha Vencimiento", "FECHA", 0),
-                    NewField(CLS_Control_DemosInfo.FieldNames.DB_Ebook_Base, "Direccion backup BD Ebook:", "TEXTO", 500),
-                    NewField(CLS_Control_DemosInfo.FieldNames.DB_Estuder_Base, "Direccion backup Configuracion:", "TEXTO", 500),
-                    NewField(CLS_Control_DemosInfo.FieldNames.DB_Password_Bas, "Direccion backup BD Password:", "TEXTO", 500),
-                    NewField(CLS_Control_DemosInfo.FieldNames.DB_Ebook_Demo, "Nuevo Nombre BD eBook:", "TEXTO", 500),
-                    NewField(CLS_Control_DemosInfo.FieldNames.DB_Estuder_Demo, "Nuevo Nombre BD Configuracion:", "TEXTO", 500),
-                    NewField(CLS_Control_DemosInfo.FieldNames.DB_Password_Dem, "Nuevo Nombre BD Password:", "TEXTO", 500),
-                    NewField(CLS_Control_DemosInfo.FieldNames.Licencia, "Licencia", "TEXTO", 50),
-                    NewField(CLS_Control_DemosInfo.FieldNames.CodigoSeguridad, "Codigo Seguridad", "CLAVE", 200),
-                    NewField(CLS_Control_DemosInfo.FieldNames.Generado, "Generado", "SINO", 0),
-                    NewField(CLS_Control_DemosInfo.FieldNames.ClavedelProyect, "Clave del Proyecto", "TEXTO", 50),
-                    NewField(CLS_Control_DemosInfo.FieldNames.RutaMinetra, "RutaMinetra", "TEXTO", 1000),
-                    NewField(CLS_Control_DemosInfo.FieldNames.Correo, "Correo", "TEXTO", 1000),
-                    NewField(CLS_Control_DemosInfo.FieldNames.IdProject, "IdProject", "NUMERO", 0),
-                    NewField(CLS_Control_DemosInfo.FieldNames.UsuarioDemo, "Usuario", "TEXTO", 50),
-                    NewField(CLS_Control_DemosInfo.FieldNames.PasswordDemo, "Contraseña demo", "TEXTO", 50),
-                    NewField(CLS_Control_DemosInfo.FieldNames.CorreoDemo, "Correo demo", "TEXTO", 200),
-                    NewField(CLS_Control_DemosInfo.FieldNames.Disponible, "Disponible", "SINO", 0),
-                    NewField(CLS_Control_DemosInfo.FieldNames.RequestId, "Id Solicitud", "NUMERO", 0),
-                    NewField(CLS_Control_DemosInfo.FieldNames.AccessLink, "Link de acceso:", "TEXTO", 2000),
-                    NewField(CLS_Control_DemosInfo.FieldNames.UserAD, "Usuario AD:", "TEXTO", 50),
-                    NewField(CLS_Control_DemosInfo.FieldNames.PasswordAD, "Password AD:", "TEXTO", 100)}
-                Dim template As New CLS_Template With {.Description = BookName, .Fields = fields, .Version = TemplateVersion}
+                Dim template As New CLS_Template With {.Description = BookName, .Fields = New CLS_RequestDemos_BAL().GetTemplateFieldCollection(), .Version = TemplateVersion}
                 Return New CLS_BookStructure(AssemblyName, BookInf, "Book para el control de los proyectos demo", template)
             Catch ex As Exception
                 Throw New Exception(String.Format("CLS_Control_DemosBAL.GetBookStructure : {0}", ex.Message), ex)
