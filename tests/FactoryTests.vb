@@ -129,6 +129,9 @@ Public Class FactoryTests
         Dim messages As New List(Of String)
         Dim system = [GLOBAL].CONFIG
         Assert.That(Function() CLS_FactoryDemos_BAL.DeleteDemo(generatedId, Sub(m) messages.Add(m)), Throws.Exception.With.Message.EqualTo("DeleteDemo: La licencia especificada no existe."))
+        Assert.That([GLOBAL].CONFIG, [Is].SameAs(system))
+        Assert.That(Function() New CLS_RequestDemos_DAL().DeleteAreaDemo(generatedId), Throws.Exception.With.Message.EqualTo("La licencia especificada no existe."))
+        Assert.That(DevExpress.XtraSplashScreen.SplashScreenManager.Default.IsSplashFormVisible, [Is].False)
         [GLOBAL].CONFIG = system
         Assert.That(requests.GetRequestById(generatedId), [Is].Not.Null)
         Call New CLS_FactoryDemos_BAL().DeleteDemosExpired(Sub(m) messages.Add(m))

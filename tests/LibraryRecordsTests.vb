@@ -35,6 +35,9 @@ Public Class LibraryRecordsTests
         Assert.That({saved.Id, saved.DiasNotificacion, saved.LicenciaDefault, saved.Server, saved.DBUser, saved.DBPassword, saved.RutaDefaultDlls},
                     [Is].EqualTo({config.Id, 5, "AAAA-BBBB-CCCC-DDDD", "SQLMAIN", "admin", "pw", Windows.Forms.Application.StartupPath & "\"}))
         Assert.That(bal.LoadConfigurationDefault().Id, [Is].EqualTo(config.Id))
+        saved.DiasNotificacion = 9
+        bal.Save(saved)
+        Assert.That(bal.LoadGeneralConfiguracion().DiasNotificacion, [Is].EqualTo(9))
         Assert.That(Query("SELECT COUNT(*) FROM BK_Config_Emulador").Rows(0)(0), [Is].EqualTo(1))
 
         Dim help = bal.GetorCreateHelpEmulador()
@@ -51,7 +54,7 @@ Public Class LibraryRecordsTests
         Dim id = bal.Save(demo)
         Assert.That(id, [Is].GreaterThan(0))
         Dim read = bal.GetEntityObject(id)
-        For Each p In GetType(CLS_Control_DemosInfo).GetProperties().Where(Function(x) x.Name <> "UserAD" AndAlso x.Name <> "PasswordAD")
+        For Each p In GetType(CLS_Control_DemosInfo).GetProperties()
             Assert.That(p.GetValue(read), [Is].EqualTo(p.GetValue(demo)), p.Name)
         Next
 
@@ -81,6 +84,8 @@ Public Class LibraryRecordsTests
 
         Assert.That(bal.GetDemos("AAAA-BBBB-CCCC-DDDD").Select(Function(d) d.NombreProyectoD), [Is].EqualTo({"Primera", "Tercera"}))
         Assert.That(bal.GetRequestById(ids(1)).NombreProyectoD, [Is].EqualTo("Segunda"))
+        Query($"UPDATE {New CLS_RequestDemos_DAL().HeaderTableName} SET RequestId = 77 WHERE NUM_DOC = {ids(1)}")
+        Assert.That(bal.GetRequestById(ids(1)).RequestId, [Is].EqualTo(77))
         Assert.That(bal.UserIsUsedInOtherDemos("ana"), [Is].True)
         Assert.That(bal.UserIsUsedInOtherDemos("luis"), [Is].False)
         Assert.That(bal.GetAllDemos().Rows.Count, [Is].EqualTo(3))

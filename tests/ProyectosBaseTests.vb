@@ -53,6 +53,9 @@ Public Class ProyectosBaseTests
         Assert.That(row("Productos"), [Is].EqualTo("A,B"))
         Assert.That(row("USUARIO"), [Is].EqualTo("ADM"))
         Assert.That(list.Select($"NUM_DOC = {empty}").Single()("Productos"), [Is].EqualTo(""))
+        Dim withoutProducts = DAL.GetEntityObject(empty)
+        withoutProducts.Descripcion = "Sin productos"
+        Assert.That(DAL.Update(withoutProducts), [Is].EqualTo(empty))
         Assert.That(New CLS_Proyectos_BaseBAL().GetEntityObject(row).NombreProyectoB, [Is].EqualTo("Plant's Core"))
     End Sub
 

@@ -49,6 +49,7 @@ Public Class WizardTests
                 GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Edit(wizard, "TextEditNombreProcBase"), {EventArgs.Empty})
                 Assert.That(Edit(wizard, "TextEditNombreProcBase").Text, [Is].EqualTo("Planta"))
                 ClickNext(wizard)
+                Assert.That(Edit(wizard, "TextEditDirMinetraBase").Text, [Is].EqualTo("/base/planta"))
                 For Each name In {"TextEditDirMinetraBase", "TextEditNombreProyDemo"}
                     Edit(wizard, name).Text = ""
                 Next

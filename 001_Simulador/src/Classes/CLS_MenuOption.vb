@@ -82,10 +82,10 @@ Public Class CLS_MenuOption
             ' machine.
             ClientStream = New NamedPipeClientStream(Server)
 
-            Dim BussinessLayer = New CHK_Simulador
             ' Connect has no timeout, so this blocks until the listening process has created the
             ' pipe.
             ClientStream.Connect()
+            Dim BussinessLayer = New CHK_Simulador
 
             ' The handler is attached after Connect, so no progress message can be written to an
             ' unconnected pipe.
@@ -108,9 +108,11 @@ Public Class CLS_MenuOption
             Dim frmProgress = New xFrmProgress(BussinessLayer.ProgressTable)
             frmProgress.Show()
 
-            BussinessLayer.ExecuteAssemblyBookStructure()
-
-            frmProgress.Close()
+            Try
+                BussinessLayer.ExecuteAssemblyBookStructure()
+            Finally
+                frmProgress.Close()
+            End Try
 
             MessageBox.Show("Proceso de verificación terminado correctamente.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
@@ -165,6 +167,7 @@ Public Class CLS_MenuOption
                 SplashScreenManager.Default.CloseWaitForm()
             End If
         End If
+        senderForm1.Dispose()
 
 
     End Sub

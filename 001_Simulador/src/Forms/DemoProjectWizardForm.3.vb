@@ -16,9 +16,9 @@ Partial Public Class DemoProjectWizardForm
 
         ControlDemoInfo.NombreProyectoB = TextEditNombreProcBase.Text
         ControlDemoInfo.DirectorioDlls = TextEditDirMinetraBase.Text
-        ControlDemoInfo.DB_Ebook_Base = TextEditRutaMinetra.Text
-        ControlDemoInfo.DB_Estuder_Base = TextEditRutaMinetra.Text
-        ControlDemoInfo.DB_Password_Bas = TextEditRutaMinetra.Text
+        ControlDemoInfo.DB_Ebook_Base = TextEditDirBackupE.Text
+        ControlDemoInfo.DB_Estuder_Base = TextEditDirBackupS.Text
+        ControlDemoInfo.DB_Password_Bas = TextEditDirBackupP.Text
         ControlDemoInfo.DB_Server = TextEditServidorBase.Text
         ControlDemoInfo.DB_User = TextEditUsuarioBase.Text
         ControlDemoInfo.DB_Pass = TextEditContraseñaBase.Text
@@ -134,9 +134,8 @@ Partial Public Class DemoProjectWizardForm
 
             If Not String.IsNullOrEmpty(TextEditIdProject.Text) Then IdProject = CInt(TextEditIdProject.Text)
 
-            ' CInt reads the raw text, so an empty or non-numeric id throws here, before the
-            ' IdProject check below.
-            Dim ProyectPrin As LORVAVEX.MINETRA.CoreFoundation.CHK_NET.EntityObjects.CLS_ProjectInfo = New CLS_FuncionesBAL().ProjectPrincipal(CInt(TextEditIdProject.Text))
+            ' An empty id stays 0 and is stopped by the IdProject check below.
+            Dim ProyectPrin As LORVAVEX.MINETRA.CoreFoundation.CHK_NET.EntityObjects.CLS_ProjectInfo = New CLS_FuncionesBAL().ProjectPrincipal(IdProject)
 
             If IdProject = 0 Then Throw New Exception("No se encontro proyecto de con el IdProject usado.")
 
@@ -176,7 +175,6 @@ Partial Public Class DemoProjectWizardForm
             TextEditCveProyecto.Text = CveProyecto
             TextEditNombreProyDemo.Text = NombreProyecto
             TextEditRutaMinetra.Text = NewDirDemo
-            TextEditDirMinetraBase.Text = NewDirDemo
             TextEditCorreo.Text = LORVAVEX.PROCNASA.[GLOBAL].gUsuario.Correo
             TextEditLicencia.Text = LORVAVEX.PROCNASA.[GLOBAL].CONFIG.LicenseSerial
             TextEditUsuario_Demo.Text = LORVAVEX.PROCNASA.[GLOBAL].CONFIG.Username

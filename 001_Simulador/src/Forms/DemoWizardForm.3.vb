@@ -318,7 +318,7 @@ Partial Public Class DemoWizardForm
                 idProject = CInt(Me.TextEditIdProject.Text)
             End If
             Dim DataProject As CLS_ProjectInfo = New _
-                  CLS_FuncionesBAL().ProjectPrincipal(CInt(Me.TextEditIdProject.Text))
+                  CLS_FuncionesBAL().ProjectPrincipal(idProject)
             If idProject = 0 Then
                 Throw New Exception("No se encontro proyecto de con el IdProject usado.")
             End If
@@ -365,7 +365,6 @@ Partial Public Class DemoWizardForm
             Me.TextEditCveProyecto.Text = Cveproject
             Me.TextEditNombreProyDemo.Text = NameProy_Demo
             Me.TextEditRutaMinetra.Text = DirMinetra
-            Me.TextEditDirMinetraBase.Text = DirMinetra
             ' The global user must be a CLS_ELEMENTO, or the cast throws.
             Me.TextEditCorreo.Text = CType(LORVAVEX.PROCNASA.[GLOBAL].gUsuario,
                                            LORVAVEX.PROCNASA.Classes.CLS_ELEMENTO).Correo

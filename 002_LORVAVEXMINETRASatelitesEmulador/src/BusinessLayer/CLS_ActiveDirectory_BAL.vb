@@ -12,35 +12,36 @@ Namespace BusinessLayer
 
                 ' The context name is the first label of Server and the container is built from
                 ' all its labels. For example, "corp.local" gives "corp" and "DC=corp,DC=local".
-                Dim DomainContext As PrincipalContext = New PrincipalContext(ContextType.Domain, Server.Split("."c)(0), GetDomainConfig(Server), ServerUser, Password)
-                Dim User As UserPrincipal = New UserPrincipal(DomainContext)
+                Using DomainContext As PrincipalContext = New PrincipalContext(ContextType.Domain, Server.Split("."c)(0), GetDomainConfig(Server), ServerUser, Password)
+                    Dim User As UserPrincipal = New UserPrincipal(DomainContext)
 
-                ' search te user 
-                User = UserPrincipal.FindByIdentity(DomainContext, IdentityType.Name, UserInfo.Name)
+                    ' search te user 
+                    User = UserPrincipal.FindByIdentity(DomainContext, IdentityType.Name, UserInfo.Name)
 
-                With UserInfo
-                    ' The lookup is by Name, which is only assigned on creation, so an existing
-                    ' account is never renamed here.
-                    If User Is Nothing Then
-                        User = New UserPrincipal(DomainContext)
-                        User.Name = .Name
-                    End If
+                    With UserInfo
+                        ' The lookup is by Name, which is only assigned on creation, so an existing
+                        ' account is never renamed here.
+                        If User Is Nothing Then
+                            User = New UserPrincipal(DomainContext)
+                            User.Name = .Name
+                        End If
 
-                    User.Enabled = .Enabled
-                    User.SamAccountName = .SamAccountName
-                    User.GivenName = .GivenName
-                    User.Surname = .Surname
-                    User.DisplayName = .DisplayName
-                    User.Description = .Description
-                    User.PasswordNeverExpires = .PasswordNeverExpires
-                    ' Every save resets the password to UserInfo.Password, for existing accounts
-                    ' as well as new ones.
-                    User.SetPassword(.Password)
-                    User.EmailAddress = .Email
-                End With
+                        User.Enabled = .Enabled
+                        User.SamAccountName = .SamAccountName
+                        User.GivenName = .GivenName
+                        User.Surname = .Surname
+                        User.DisplayName = .DisplayName
+                        User.Description = .Description
+                        User.PasswordNeverExpires = .PasswordNeverExpires
+                        ' Every save resets the password to UserInfo.Password, for existing accounts
+                        ' as well as new ones.
+                        User.SetPassword(.Password)
+                        User.EmailAddress = .Email
+                    End With
 
-                User.Save()
-                Return True
+                    User.Save()
+                    Return True
+                End Using
             Catch ex As Exception
                 ' Callers receive only the original message, prefixed with the method name.
                 Throw New Exception(String.Format("SaveUser: {0}", ex.Message))
@@ -49,23 +50,24 @@ Namespace BusinessLayer
 
         Public Shared Function SaveGroup(GroupInfo As CLS_ADGroup_Info, Server As String, ServerUser As String, Password As String) As Boolean
             Try
-                Dim DomainContext As PrincipalContext = New PrincipalContext(ContextType.Domain, Server.Split("."c)(0), GetDomainConfig(Server), ServerUser, Password)
-                ' The lookup uses the trimmed name, but Name and SamAccountName are written from
-                ' GroupInfo.Name as given.
-                Dim Group As GroupPrincipal = GroupPrincipal.FindByIdentity(DomainContext, GroupInfo.Name.Trim)
-                With GroupInfo
-                    If Group Is Nothing Then
-                        Group = New GroupPrincipal(DomainContext)
-                        Group.Name = .Name
-                    End If
+                Using DomainContext As PrincipalContext = New PrincipalContext(ContextType.Domain, Server.Split("."c)(0), GetDomainConfig(Server), ServerUser, Password)
+                    ' The lookup uses the trimmed name, but Name and SamAccountName are written from
+                    ' GroupInfo.Name as given.
+                    Dim Group As GroupPrincipal = GroupPrincipal.FindByIdentity(DomainContext, GroupInfo.Name.Trim)
+                    With GroupInfo
+                        If Group Is Nothing Then
+                            Group = New GroupPrincipal(DomainContext)
+                            Group.Name = .Name
+                        End If
 
-                    Group.SamAccountName = .Name
-                    Group.Description = .Description
+                        Group.SamAccountName = .Name
+                        Group.Description = .Description
 
-                End With
+                    End With
 
-                Group.Save()
-                Return True
+                    Group.Save()
+                    Return True
+                End Using
             Catch ex As Exception
                 Throw New Exception(String.Format("SaveGroup: {0}", ex.Message))
             End Try
@@ -82,32 +84,34 @@ Namespace BusinessLayer
 
                 ' authenticate
                 DomainContext = New PrincipalContext(ContextType.Domain, Server.Split("."c)(0), GetDomainConfig(Server), ServerUser, Password)
+                Using DomainContext
 
 
-                ' Find User by the UserNameFilter
-                User = UserPrincipal.FindByIdentity(DomainContext, IdentityType.SamAccountName, UserName)
+                    ' Find User by the UserNameFilter
+                    User = UserPrincipal.FindByIdentity(DomainContext, IdentityType.SamAccountName, UserName)
 
-                Group = GroupPrincipal.FindByIdentity(DomainContext, IdentityType.Name, GroupName.Trim)
+                    Group = GroupPrincipal.FindByIdentity(DomainContext, IdentityType.Name, GroupName.Trim)
 
 
-                ' If found 
-                If Not Group Is Nothing Then
+                    ' If found 
+                    If Not Group Is Nothing Then
 
-                    ' If found add user in others group
-                    If Not User Is Nothing Then
-                        ' This check keeps a user from being added twice, and the group is saved
-                        ' only when its membership changes.
-                        If Not Group.Members.Contains(User) Then
-                            Group.Members.Add(User)
-                            Group.Save()
+                        ' If found add user in others group
+                        If Not User Is Nothing Then
+                            ' This check keeps a user from being added twice, and the group is saved
+                            ' only when its membership changes.
+                            If Not Group.Members.Contains(User) Then
+                                Group.Members.Add(User)
+                                Group.Save()
+                            End If
+
                         End If
 
                     End If
 
-                End If
 
-
-                Return True
+                    Return True
+                End Using
             Catch ex As Exception
                 Throw New Exception(String.Format("AddUserInGroup: {0}", ex.Message))
             End Try
@@ -152,15 +156,16 @@ Namespace BusinessLayer
 
         Public Shared Function DeleteUser(UserAD As String, Server As String, UserAdmin As String, Password As String) As Boolean
             Try
-                Dim DomainContext As PrincipalContext = New PrincipalContext(ContextType.Domain, Server.Split("."c)(0), GetDomainConfig(Server), UserAdmin, Password)
+                Using DomainContext As PrincipalContext = New PrincipalContext(ContextType.Domain, Server.Split("."c)(0), GetDomainConfig(Server), UserAdmin, Password)
 
-                ' Find User by the UserNameFilter
-                Dim u As UserPrincipal = UserPrincipal.FindByIdentity(DomainContext, IdentityType.SamAccountName, UserAD)
+                    ' Find User by the UserNameFilter
+                    Dim u As UserPrincipal = UserPrincipal.FindByIdentity(DomainContext, IdentityType.SamAccountName, UserAD)
 
-                ' If the account is not found, this call fails and the caller gets the wrapped
-                ' exception rather than False.
-                u.Delete()
-                Return True
+                    ' If the account is not found, this call fails and the caller gets the wrapped
+                    ' exception rather than False.
+                    u.Delete()
+                    Return True
+                End Using
             Catch ex As Exception
                 Throw New Exception(String.Format("DeleteUser: {0}", ex.Message))
             End Try
@@ -168,15 +173,16 @@ Namespace BusinessLayer
 
         Public Shared Function CountUsersInGroup(GroupName As String, Server As String, UserAdmin As String, Password As String) As Integer
             Try
-                Dim DomainContext As PrincipalContext = New PrincipalContext(ContextType.Domain, Server.Split("."c)(0), GetDomainConfig(Server), UserAdmin, Password)
+                Using DomainContext As PrincipalContext = New PrincipalContext(ContextType.Domain, Server.Split("."c)(0), GetDomainConfig(Server), UserAdmin, Password)
 
 
-                ' Find Group by the GroupNameFilter
-                Dim missGroup As GroupPrincipal = GroupPrincipal.FindByIdentity(DomainContext, GroupName)
+                    ' Find Group by the GroupNameFilter
+                    Dim missGroup As GroupPrincipal = GroupPrincipal.FindByIdentity(DomainContext, GroupName)
 
-                ' A missing group counts as 0. Members holds only direct members, of any principal
-                ' type.
-                Return If(missGroup IsNot Nothing, missGroup.Members.Count, 0)
+                    ' A missing group counts as 0. Members holds only direct members, of any principal
+                    ' type.
+                    Return If(missGroup IsNot Nothing, missGroup.Members.Count, 0)
+                End Using
             Catch ex As Exception
                 Throw New Exception(String.Format("CountUsersInGroup: {0}", ex.Message))
             End Try
@@ -184,14 +190,15 @@ Namespace BusinessLayer
 
         Public Shared Function DeleteGroup(GroupName As String, Server As String, UserAdmin As String, Password As String) As Boolean
             Try
-                Dim DomainContext As PrincipalContext = New PrincipalContext(ContextType.Domain, Server.Split("."c)(0), GetDomainConfig(Server), UserAdmin, Password)
+                Using DomainContext As PrincipalContext = New PrincipalContext(ContextType.Domain, Server.Split("."c)(0), GetDomainConfig(Server), UserAdmin, Password)
 
-                ' Find group by the GroupNameFilter
-                Dim missGroup As GroupPrincipal = GroupPrincipal.FindByIdentity(DomainContext, GroupName)
+                    ' Find group by the GroupNameFilter
+                    Dim missGroup As GroupPrincipal = GroupPrincipal.FindByIdentity(DomainContext, GroupName)
 
-                ' If the group is not found, this call fails the same way as DeleteUser.
-                missGroup.Delete()
-                Return True
+                    ' If the group is not found, this call fails the same way as DeleteUser.
+                    missGroup.Delete()
+                    Return True
+                End Using
             Catch ex As Exception
                 Throw New Exception(String.Format("DeleteGroup: {0}", ex.Message))
             End Try

@@ -120,8 +120,8 @@ Namespace DataLayer
                             colFields.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("RutaDefaultDlls", .RutaDefaultDlls, FieldType.Text))
                             colFields.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("RutaDefaultDemo", .RutaDefaultDemo, FieldType.Text))
                             colFields.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("LicenciaDefault", .LicenciaDefault, FieldType.Text))
-                            ' These two fields go through the encrypted text type. All other text
-                            ' fields are passed as plain text.
+                            ' These two fields and PasswordAD go through the encrypted text type. All
+                            ' other text fields are passed as plain text.
                             colFields.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("CodigoSeguridad", .CodigoSeguridad, FieldType.TextEncripted))
                             colFields.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("DBPassword", .DBPassword, FieldType.TextEncripted))
                             ' The numeric value travels as a string. The Numeric type tells the
@@ -129,7 +129,7 @@ Namespace DataLayer
                             colFields.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("DiasNotificacion", CStr(.DiasNotificacion), FieldType.Numeric))
                             colFields.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("Domain", .Domain, FieldType.Text))
                             colFields.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("UserAD", .UserAD, FieldType.Text))
-                            colFields.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("PasswordAD", .PasswordAD, FieldType.Text))
+                            colFields.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("PasswordAD", .PasswordAD, FieldType.TextEncripted))
                             colFields.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("BaseUrl", .BaseUrl, FieldType.Text))
                             colFields.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("PathTSplus", .PathTSplus, FieldType.Text))
                         End With
@@ -161,9 +161,10 @@ Namespace DataLayer
                             colFields.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("LicenciaDefault", .LicenciaDefault, FieldType.Text))
                             colFields.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("CodigoSeguridad", .CodigoSeguridad, FieldType.TextEncripted))
                             colFields.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("DBPassword", .DBPassword, FieldType.TextEncripted))
+                            colFields.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("DiasNotificacion", CStr(.DiasNotificacion), FieldType.Numeric))
                             colFields.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("Domain", .Domain, FieldType.Text))
                             colFields.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("UserAD", .UserAD, FieldType.Text))
-                            colFields.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("PasswordAD", .PasswordAD, FieldType.Text))
+                            colFields.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("PasswordAD", .PasswordAD, FieldType.TextEncripted))
                             colFields.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("BaseUrl", .BaseUrl, FieldType.Text))
                             colFields.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("PathTSplus", .PathTSplus, FieldType.Text))
                         End With

@@ -189,6 +189,12 @@ Namespace DataLayer
             If Not IsDBNull(Row("AccessLink")) Then
               .AccessLink = Row("AccessLink")
             End If
+            If Not IsDBNull(Row("UserAD")) Then
+              .UserAD = Row("UserAD")
+            End If
+            If Not IsDBNull(Row("PasswordAD")) Then
+              .PasswordAD = Row("PasswordAD")
+            End If
           End If
         End With
         Return Control_DemosInfo
@@ -373,7 +379,7 @@ Namespace DataLayer
             FieldValues.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("FechaCreacion", CType(.FechaCreacion, String), FieldType.Series))
             FieldValues.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("FechaVencimient", CType(.FechaVencimient, String), FieldType.Series))
 
-            FieldValues.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("CodigoSeguridad", .CodigoSeguridad, FieldType.Text))
+            FieldValues.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("CodigoSeguridad", .CodigoSeguridad, FieldType.EncryptedText))
             FieldValues.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("Generado", CType(.Generado, String), FieldType.Boolean))
             FieldValues.Add(New LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues("RutaMinetra", .RutaMinetra, FieldType.Text))
 
@@ -998,103 +1004,111 @@ Namespace DataLayer
         If MessageBox.Show(String.Format("Confirma que desea eliminar el proyecto Demo [{0}]?", obj.NombreProyectoD, vbNewLine), _
               "Importante", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
 
-          DevExpress.XtraSplashScreen.SplashScreenManager.ShowForm(New Form, GetType(LORVAVEX.MINETRA.CoreFoundation.WaitForm1), True, True, False)
-
-          If Not DevExpress.XtraSplashScreen.SplashScreenManager.Default Is Nothing Then
-            If Not DevExpress.XtraSplashScreen.SplashScreenManager.Default.IsSplashFormVisible Then
-              DevExpress.XtraSplashScreen.SplashScreenManager.Default.ShowWaitForm()
+          Dim WaitParent As New Form
+          DevExpress.XtraSplashScreen.SplashScreenManager.ShowForm(WaitParent, GetType(LORVAVEX.MINETRA.CoreFoundation.WaitForm1), True, True, False)
+          Try
+            If Not DevExpress.XtraSplashScreen.SplashScreenManager.Default Is Nothing Then
+              If Not DevExpress.XtraSplashScreen.SplashScreenManager.Default.IsSplashFormVisible Then
+                DevExpress.XtraSplashScreen.SplashScreenManager.Default.ShowWaitForm()
+              End If
+              DevExpress.XtraSplashScreen.SplashScreenManager.Default.SetWaitFormDescription(String.Format("Verificando proyecto {0}demo a aliminar...", vbNewLine))
             End If
-            DevExpress.XtraSplashScreen.SplashScreenManager.Default.SetWaitFormDescription(String.Format("Verificando proyecto {0}demo a aliminar...", vbNewLine))
-          End If
 
-          Dim LastChar As String = Mid(obj.RutaMinetra, obj.RutaMinetra.Length, 1)
-          If LastChar <> "\" Then obj.RutaMinetra = obj.RutaMinetra + "\"
+            Dim LastChar As String = Mid(obj.RutaMinetra, obj.RutaMinetra.Length, 1)
+            If LastChar <> "\" Then obj.RutaMinetra = obj.RutaMinetra + "\"
 
-          ' This loads the Lorvavex.sys of the demo folder into the process-wide config, and it
-          ' stays loaded after this method ends.
-          PROCNASA.GLOBAL.CONFIG = New PROCNASA.BusinessLayer.CLS_Config99("Lorvavex", obj.RutaMinetra)
-          PROCNASA.GLOBAL.CONFIG.Read()
+            ' This loads the Lorvavex.sys of the demo folder into the process-wide config, and it
+            ' stays loaded after this method ends.
+            PROCNASA.GLOBAL.CONFIG = New PROCNASA.BusinessLayer.CLS_Config99("Lorvavex", obj.RutaMinetra)
+            PROCNASA.GLOBAL.CONFIG.Read()
 
-          'Preguntamos si el lorvavex.sys coincide con el proyecto demo a borrar.
-          If obj.NombreProyectoD <> PROCNASA.GLOBAL.CONFIG.ProjectName Then
-            Throw New Exception("Lorvavex.sys no conincide con el nombre del proyecto demo.")
-          End If
-          ' ProjectCode in this file is the licence-server Id that CreateProject saved in step 13.
-          Dim ProjectCode As Integer = CType(PROCNASA.GLOBAL.CONFIG.ProjectCode, Integer)
-          ' This reloads the licence and sets the proxy to the secondary service before
-          ' DeleteProject below.
-          ValidateLicenceAndSecurityCode(obj.Licencia, obj.CodigoSeguridad)
-
-          SplashScreenManager.Default.SetWaitFormDescription(String.Format("Obteniendo datos de proyecto {0}demo a eliminar...", vbNewLine))
-          Dim demoProject As New LORVAVEX.MINETRA.CoreFoundation.CHK_NET.EntityObjects.CLS_ProjectInfo
-          Dim projectinfoBAL As New LORVAVEX.MINETRA.CoreFoundation.Chk_Net.BusinessLayer.CLS_Project
-
-          demoProject = projectinfoBAL.GetProjectFromSys(Convert.ToInt32(ProjectCode))
-          Dim projinfoLocal As New LORVAVEX.MINETRA.CoreFoundation.MinetraLicenseService.CLS_ProjectInfo
-          ' The project is looked up in the local Lorvavex.sys first. The licence web service is
-          ' asked only when that lookup returns Nothing.
-          If demoProject Is Nothing Then
-            Dim LicenseService As New Service
-            LicenseService.AuthSoapHdValue = New AuthSoapHd
-            LicenseService.AuthSoapHdValue.UserName = CLS_Encryption.Encrypt("service_user")
-            LicenseService.AuthSoapHdValue.Password = CLS_Encryption.Encrypt("YOUR_SERVICE_PASSWORD")
-
-            projinfoLocal = LicenseService.GetProject(ProjectCode)
-            If Not projinfoLocal Is Nothing Then
-              demoProject = New LORVAVEX.MINETRA.CoreFoundation.CHK_NET.EntityObjects.CLS_ProjectInfo()
-
-              demoProject.EstuderDatabase = projinfoLocal.EstuderDatabsase
-              demoProject.EstuderPassword = projinfoLocal.EstuderPassword
-              demoProject.PasswordDatabase = projinfoLocal.PasswordDatabase
-              demoProject.PasswordPassword = projinfoLocal.PasswordPassword
-              demoProject.EbookDatabase = projinfoLocal.EbookDatabase
-              demoProject.EbookPassword = projinfoLocal.EbookPassword
-
-              demoProject.ConfigurationName = projinfoLocal.ConfigurationName
-              demoProject.PasswordServer = projinfoLocal.PasswordServer
-              demoProject.PasswordUser = projinfoLocal.PasswordUser
-
-              ' The copy built from the web service carries no serial: IdSerial is 0 and
-              ' LicenseSerial is empty.
-              demoProject.IdSerial = 0
-              demoProject.Id = projinfoLocal.Id
-              demoProject.LicenseObjectId = projinfoLocal.LicenseObjectId
-              demoProject.LicenseSerial = String.Empty
+            'Preguntamos si el lorvavex.sys coincide con el proyecto demo a borrar.
+            If obj.NombreProyectoD <> PROCNASA.GLOBAL.CONFIG.ProjectName Then
+              Throw New Exception("Lorvavex.sys no conincide con el nombre del proyecto demo.")
             End If
-          End If
+            ' ProjectCode in this file is the licence-server Id that CreateProject saved in step 13.
+            Dim ProjectCode As Integer = CType(PROCNASA.GLOBAL.CONFIG.ProjectCode, Integer)
+            ' This reloads the licence and sets the proxy to the secondary service before
+            ' DeleteProject below.
+            ValidateLicenceAndSecurityCode(obj.Licencia, obj.CodigoSeguridad)
 
-          If demoProject Is Nothing Then
-            Throw New Exception("Proyecto no encontrado.")
-          Else
-            SplashScreenManager.Default.SetWaitFormDescription(String.Format("Eliminando proyecto demo {0}de servidor de licencias...", vbNewLine))
-            ' The licence-server project is removed first. If this throws, the folder and the
-            ' record are left as they are.
-            LicenseServiceProxy.DeleteProject(demoProject)
+            SplashScreenManager.Default.SetWaitFormDescription(String.Format("Obteniendo datos de proyecto {0}demo a eliminar...", vbNewLine))
+            Dim demoProject As New LORVAVEX.MINETRA.CoreFoundation.CHK_NET.EntityObjects.CLS_ProjectInfo
+            Dim projectinfoBAL As New LORVAVEX.MINETRA.CoreFoundation.Chk_Net.BusinessLayer.CLS_Project
 
-            SplashScreenManager.Default.SetWaitFormDescription(String.Format("Eliminando area de minetra..."))
-            ' Failures while deleting the folder are ignored, so the record below is still
-            ' soft-deleted even when files remain.
-            Try
-              If Directory.Exists(obj.RutaMinetra) Then
-                My.Computer.FileSystem.DeleteDirectory(obj.RutaMinetra, FileIO.DeleteDirectoryOption.DeleteAllContents)
+            demoProject = projectinfoBAL.GetProjectFromSys(Convert.ToInt32(ProjectCode))
+            Dim projinfoLocal As New LORVAVEX.MINETRA.CoreFoundation.MinetraLicenseService.CLS_ProjectInfo
+            ' The project is looked up in the local Lorvavex.sys first. The licence web service is
+            ' asked only when that lookup returns Nothing.
+            If demoProject Is Nothing Then
+              Dim LicenseService As New Service
+              LicenseService.AuthSoapHdValue = New AuthSoapHd
+              LicenseService.AuthSoapHdValue.UserName = CLS_Encryption.Encrypt("service_user")
+              LicenseService.AuthSoapHdValue.Password = CLS_Encryption.Encrypt("YOUR_SERVICE_PASSWORD")
+
+              projinfoLocal = LicenseService.GetProject(ProjectCode)
+              If Not projinfoLocal Is Nothing Then
+                demoProject = New LORVAVEX.MINETRA.CoreFoundation.CHK_NET.EntityObjects.CLS_ProjectInfo()
+
+                demoProject.EstuderDatabase = projinfoLocal.EstuderDatabsase
+                demoProject.EstuderPassword = projinfoLocal.EstuderPassword
+                demoProject.PasswordDatabase = projinfoLocal.PasswordDatabase
+                demoProject.PasswordPassword = projinfoLocal.PasswordPassword
+                demoProject.EbookDatabase = projinfoLocal.EbookDatabase
+                demoProject.EbookPassword = projinfoLocal.EbookPassword
+
+                demoProject.ConfigurationName = projinfoLocal.ConfigurationName
+                demoProject.PasswordServer = projinfoLocal.PasswordServer
+                demoProject.PasswordUser = projinfoLocal.PasswordUser
+
+                ' The copy built from the web service carries no serial: IdSerial is 0 and
+                ' LicenseSerial is empty.
+                demoProject.IdSerial = 0
+                demoProject.Id = projinfoLocal.Id
+                demoProject.LicenseObjectId = projinfoLocal.LicenseObjectId
+                demoProject.LicenseSerial = String.Empty
+              End If
+            End If
+
+            If demoProject Is Nothing Then
+              Throw New Exception("Proyecto no encontrado.")
+            Else
+              SplashScreenManager.Default.SetWaitFormDescription(String.Format("Eliminando proyecto demo {0}de servidor de licencias...", vbNewLine))
+              ' The licence-server project is removed first. If this throws, the folder and the
+              ' record are left as they are.
+              LicenseServiceProxy.DeleteProject(demoProject)
+
+              SplashScreenManager.Default.SetWaitFormDescription(String.Format("Eliminando area de minetra..."))
+              ' Failures while deleting the folder are ignored, so the record below is still
+              ' soft-deleted even when files remain.
+              Try
+                If Directory.Exists(obj.RutaMinetra) Then
+                  My.Computer.FileSystem.DeleteDirectory(obj.RutaMinetra, FileIO.DeleteDirectoryOption.DeleteAllContents)
+                End If
+
+              Catch ex As Exception
+              End Try
+
+              SplashScreenManager.Default.SetWaitFormDescription(String.Format("Eliminando registro de {0}catalogo de areas demo...", vbNewLine))
+              ' Delete negates NUM_DOC, so the demo leaves every list while its row stays in the
+              ' table.
+              Delete(obj.Id)
+
+              If Not DevExpress.XtraSplashScreen.SplashScreenManager.Default Is Nothing AndAlso _
+                    DevExpress.XtraSplashScreen.SplashScreenManager.Default.IsSplashFormVisible Then
+                DevExpress.XtraSplashScreen.SplashScreenManager.Default.CloseWaitForm()
               End If
 
-            Catch ex As Exception
-            End Try
+              MessageBox.Show("Proceso finzalizado.")
 
-            SplashScreenManager.Default.SetWaitFormDescription(String.Format("Eliminando registro de {0}catalogo de areas demo...", vbNewLine))
-            ' Delete negates NUM_DOC, so the demo leaves every list while its row stays in the
-            ' table.
-            Delete(obj.Id)
-
+            End If
+          Finally
             If Not DevExpress.XtraSplashScreen.SplashScreenManager.Default Is Nothing AndAlso _
                   DevExpress.XtraSplashScreen.SplashScreenManager.Default.IsSplashFormVisible Then
               DevExpress.XtraSplashScreen.SplashScreenManager.Default.CloseWaitForm()
             End If
-
-            MessageBox.Show("Proceso finzalizado.")
-
-          End If
+            WaitParent.Dispose()
+          End Try
 
         End If
       End If

@@ -209,8 +209,8 @@ Namespace DataLayer
                         Dim DetailsBook As New List(Of List(Of CLS_FieldValues))
 
                         ' The detail rows sent here make up the product list that is saved for
-                        ' this Id.
-                        For Each detalle As CLS_Proyectos_BaseDETInfo In Proyectos_BaseInfo.Detalle
+                        ' this Id. A project without products (Detalle Nothing) is saved with none.
+                        For Each detalle As CLS_Proyectos_BaseDETInfo In If(Proyectos_BaseInfo.Detalle, New List(Of CLS_Proyectos_BaseDETInfo))
                             Dim FieldsDetail As New List(Of CLS_FieldValues)
                             With detalle
                                 FieldsDetail.Add(New CLS_FieldValues("Productos", .Productos))
@@ -381,12 +381,12 @@ Namespace DataLayer
             Dim sSql As String = String.Empty
             Try
                 ' If the detail table name is empty, sSql stays empty, the query fails, and the
-                ' Catch returns Nothing.
+                ' Catch passes the error on.
                 If Not String.IsNullOrEmpty(DetailTableName) Then
                     sSql = String.Format("SELECT * FROM {0} WHERE NUM_DOC={1}", DetailTableName, Id)
                 End If
                 Dim dt As DataTable = SqlHelper.ExecuteDatatable(sSql, ConnectionString)
-                ' No rows and any error both yield Nothing, never an empty list.
+                ' No rows yield Nothing, never an empty list.
                 If dt IsNot Nothing AndAlso dt.Rows.Count > 0 Then
                     Dim ListOflines As New List(Of CLS_Proyectos_BaseDETInfo)
                     For Each item As DataRow In dt.Rows
@@ -395,7 +395,7 @@ Namespace DataLayer
                     Return ListOflines
                 End If
             Catch ex As Exception
-                Return Nothing
+                Throw New Exception(String.Format("CLS_Proyectos_BaseDAL.GetDetalle: {0}", ex.Message))
             End Try
             Return Nothing
         End Function

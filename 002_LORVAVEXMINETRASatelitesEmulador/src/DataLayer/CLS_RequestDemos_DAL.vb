@@ -75,7 +75,7 @@ Namespace DataLayer
                         If Not IsDBNull(Row("Correo")) Then .Correo = CType(Row("Correo"), String)
                         If Not IsDBNull(Row("IdProject")) Then .IdProject = CType(Row("IdProject"), Integer)
                         If Row.Table.Columns.Contains("RequestId") Then
-                            If Not IsDBNull(Row("RequestId")) Then .RequestId = CType(Row("Num_Doc"), Integer)
+                            If Not IsDBNull(Row("RequestId")) Then .RequestId = CType(Row("RequestId"), Integer)
                         End If
                         If Not IsDBNull(Row("UsuarioDemo")) Then .UsuarioDemo = CType(Row("UsuarioDemo"), String)
                         If Not IsDBNull(Row("PasswordDemo")) Then .PasswordDemo = CType(Row("PasswordDemo"), String)
@@ -352,78 +352,81 @@ Namespace DataLayer
             RequestDemos_Info = RequestDemos_BAL.GetRequestById(Num_Doc)
 
             If RequestDemos_Info IsNot Nothing Then
-                SplashScreenManager.ShowForm(New Form(), GetType(CoreFoundation.WaitForm1), True, True, False)
-
-                If SplashScreenManager.Default IsNot Nothing Then
-                    If Not SplashScreenManager.Default.IsSplashFormVisible Then SplashScreenManager.Default.ShowWaitForm()
-                    SplashScreenManager.Default.SetWaitFormDescription(String.Format("Verificando proyecto {0}demo a aliminar...", vbNewLine))
-                End If
-
-                'Monta la ruta de trabajo verificando si tiene o no  \
-                Dim PathArray As String = Mid(RequestDemos_Info.RutaMinetra, RequestDemos_Info.RutaMinetra.Length, 1)
-                If PathArray <> "\" Then RequestDemos_Info.RutaMinetra = RequestDemos_Info.RutaMinetra & "\"
-
-                PROCNASA.GLOBAL.CONFIG = New PROCNASA.BusinessLayer.CLS_Config99("Lorvavex", RequestDemos_Info.RutaMinetra)
-                PROCNASA.GLOBAL.CONFIG.Read()
-                If RequestDemos_Info.NombreProyectoD <> PROCNASA.GLOBAL.CONFIG.ProjectName Then Throw New Exception("Lorvavex.sys no conincide con el nombre del proyecto demo.")
-
-                Dim ProjectCode As Integer = PROCNASA.GLOBAL.CONFIG.ProjectCode
-                'Valida el codigo que se genero con el codigo que se capturo, para que pase el proceso del burl
-                Me.ValidateLicenceAndSecurityCode(RequestDemos_Info.Licencia, RequestDemos_Info.CodigoSeguridad)
-
-                SplashScreenManager.Default.SetWaitFormDescription(String.Format("Obteniendo datos de proyecto {0}demo a eliminar...", vbNewLine))
-                Dim ProjectInfo As New CLS_ProjectInfo
-                Dim Bal_Project As New CLS_Project
-
-                ProjectInfo = Bal_Project.GetProjectFromSys(Convert.ToInt32(ProjectCode))
-                'Si el proyecto esta en local, si no esta en local, busca el proyecto en el servicio web de licencias
-
-                Dim ProjectOnline As New CoreFoundation.MinetraLicenseService.CLS_ProjectInfo
-                If ProjectInfo Is Nothing Then  'Si no está en local el proyecto, proyectinfo es null
-                    Dim Service As New CoreFoundation.MinetraLicenseService.Service
-                    Service.AuthSoapHdValue = New CoreFoundation.MinetraLicenseService.AuthSoapHd
-                    Service.AuthSoapHdValue.UserName = PROCNASA.BusinessLayer.CLS_Encryption.Encrypt("usuario_servicio")
-                    Service.AuthSoapHdValue.Password = PROCNASA.BusinessLayer.CLS_Encryption.Encrypt("<SERVICE_PASSWORD>")
-
-                    ProjectOnline = Service.GetProject(ProjectCode)
-                    If ProjectOnline IsNot Nothing Then
-                        ProjectInfo = New CLS_ProjectInfo
-
-                        ProjectInfo.EstuderDatabase = ProjectOnline.EstuderDatabsase
-                        ProjectInfo.EstuderPassword = ProjectOnline.EstuderPassword
-                        ProjectInfo.PasswordDatabase = ProjectOnline.PasswordDatabase
-                        ProjectInfo.PasswordPassword = ProjectOnline.PasswordPassword
-                        ProjectInfo.EbookDatabase = ProjectOnline.EbookDatabase
-                        ProjectInfo.EbookPassword = ProjectOnline.EbookPassword
-                        ProjectInfo.ConfigurationName = ProjectOnline.ConfigurationName
-                        ProjectInfo.PasswordServer = ProjectOnline.PasswordServer
-                        ProjectInfo.PasswordUser = ProjectOnline.PasswordUser
-                        ProjectInfo.IdSerial = Nothing
-                        ProjectInfo.Id = ProjectOnline.Id
-                        ProjectInfo.LicenseObjectId = ProjectOnline.LicenseObjectId
-                        ProjectInfo.LicenseSerial = String.Empty
-                    End If
-                End If
-                If ProjectInfo Is Nothing Then Throw New Exception("Proyecto no encontrado.")
-
-                SplashScreenManager.Default.SetWaitFormDescription(String.Format("Eliminando proyecto demo {0}de servidor de licencias...", vbNewLine))
-                LicenseServiceProxy.DeleteProject(ProjectInfo)
-
-                'Borra la carpeta
-                SplashScreenManager.Default.SetWaitFormDescription(String.Format("Eliminando area de minetra..."))
+                Dim WaitParent As New Form()
+                SplashScreenManager.ShowForm(WaitParent, GetType(CoreFoundation.WaitForm1), True, True, False)
                 Try
-                    If IO.Directory.Exists(RequestDemos_Info.RutaMinetra) Then
-                        My.Computer.FileSystem.DeleteDirectory(RequestDemos_Info.RutaMinetra, FileIO.DeleteDirectoryOption.DeleteAllContents)
+                    If SplashScreenManager.Default IsNot Nothing Then
+                        If Not SplashScreenManager.Default.IsSplashFormVisible Then SplashScreenManager.Default.ShowWaitForm()
+                        SplashScreenManager.Default.SetWaitFormDescription(String.Format("Verificando proyecto {0}demo a aliminar...", vbNewLine))
                     End If
-                Catch ex As Exception
-                    'No hacer nada.
+
+                    'Monta la ruta de trabajo verificando si tiene o no  \
+                    Dim PathArray As String = Mid(RequestDemos_Info.RutaMinetra, RequestDemos_Info.RutaMinetra.Length, 1)
+                    If PathArray <> "\" Then RequestDemos_Info.RutaMinetra = RequestDemos_Info.RutaMinetra & "\"
+
+                    PROCNASA.GLOBAL.CONFIG = New PROCNASA.BusinessLayer.CLS_Config99("Lorvavex", RequestDemos_Info.RutaMinetra)
+                    PROCNASA.GLOBAL.CONFIG.Read()
+                    If RequestDemos_Info.NombreProyectoD <> PROCNASA.GLOBAL.CONFIG.ProjectName Then Throw New Exception("Lorvavex.sys no conincide con el nombre del proyecto demo.")
+
+                    Dim ProjectCode As Integer = PROCNASA.GLOBAL.CONFIG.ProjectCode
+                    'Valida el codigo que se genero con el codigo que se capturo, para que pase el proceso del burl
+                    Me.ValidateLicenceAndSecurityCode(RequestDemos_Info.Licencia, RequestDemos_Info.CodigoSeguridad)
+
+                    SplashScreenManager.Default.SetWaitFormDescription(String.Format("Obteniendo datos de proyecto {0}demo a eliminar...", vbNewLine))
+                    Dim ProjectInfo As New CLS_ProjectInfo
+                    Dim Bal_Project As New CLS_Project
+
+                    ProjectInfo = Bal_Project.GetProjectFromSys(Convert.ToInt32(ProjectCode))
+                    'Si el proyecto esta en local, si no esta en local, busca el proyecto en el servicio web de licencias
+
+                    Dim ProjectOnline As New CoreFoundation.MinetraLicenseService.CLS_ProjectInfo
+                    If ProjectInfo Is Nothing Then  'Si no está en local el proyecto, proyectinfo es null
+                        Dim Service As New CoreFoundation.MinetraLicenseService.Service
+                        Service.AuthSoapHdValue = New CoreFoundation.MinetraLicenseService.AuthSoapHd
+                        Service.AuthSoapHdValue.UserName = PROCNASA.BusinessLayer.CLS_Encryption.Encrypt("usuario_servicio")
+                        Service.AuthSoapHdValue.Password = PROCNASA.BusinessLayer.CLS_Encryption.Encrypt("<SERVICE_PASSWORD>")
+
+                        ProjectOnline = Service.GetProject(ProjectCode)
+                        If ProjectOnline IsNot Nothing Then
+                            ProjectInfo = New CLS_ProjectInfo
+
+                            ProjectInfo.EstuderDatabase = ProjectOnline.EstuderDatabsase
+                            ProjectInfo.EstuderPassword = ProjectOnline.EstuderPassword
+                            ProjectInfo.PasswordDatabase = ProjectOnline.PasswordDatabase
+                            ProjectInfo.PasswordPassword = ProjectOnline.PasswordPassword
+                            ProjectInfo.EbookDatabase = ProjectOnline.EbookDatabase
+                            ProjectInfo.EbookPassword = ProjectOnline.EbookPassword
+                            ProjectInfo.ConfigurationName = ProjectOnline.ConfigurationName
+                            ProjectInfo.PasswordServer = ProjectOnline.PasswordServer
+                            ProjectInfo.PasswordUser = ProjectOnline.PasswordUser
+                            ProjectInfo.IdSerial = Nothing
+                            ProjectInfo.Id = ProjectOnline.Id
+                            ProjectInfo.LicenseObjectId = ProjectOnline.LicenseObjectId
+                            ProjectInfo.LicenseSerial = String.Empty
+                        End If
+                    End If
+                    If ProjectInfo Is Nothing Then Throw New Exception("Proyecto no encontrado.")
+
+                    SplashScreenManager.Default.SetWaitFormDescription(String.Format("Eliminando proyecto demo {0}de servidor de licencias...", vbNewLine))
+                    LicenseServiceProxy.DeleteProject(ProjectInfo)
+
+                    'Borra la carpeta
+                    SplashScreenManager.Default.SetWaitFormDescription(String.Format("Eliminando area de minetra..."))
+                    Try
+                        If IO.Directory.Exists(RequestDemos_Info.RutaMinetra) Then
+                            My.Computer.FileSystem.DeleteDirectory(RequestDemos_Info.RutaMinetra, FileIO.DeleteDirectoryOption.DeleteAllContents)
+                        End If
+                    Catch ex As Exception
+                        'No hacer nada.
+                    End Try
+
+                    SplashScreenManager.Default.SetWaitFormDescription(String.Format("Eliminando registro de {0}catalogo de areas demo...", vbNewLine))
+                    'Elimina entrada en Request_Demos
+                    Me.Delete(RequestDemos_Info.Id)
+                Finally
+                    If SplashScreenManager.Default IsNot Nothing AndAlso SplashScreenManager.Default.IsSplashFormVisible Then SplashScreenManager.Default.CloseWaitForm()
+                    WaitParent.Dispose()
                 End Try
-
-                SplashScreenManager.Default.SetWaitFormDescription(String.Format("Eliminando registro de {0}catalogo de areas demo...", vbNewLine))
-                'Elimina entrada en Request_Demos
-                Me.Delete(RequestDemos_Info.Id)
-
-                If SplashScreenManager.Default IsNot Nothing AndAlso SplashScreenManager.Default.IsSplashFormVisible Then SplashScreenManager.Default.CloseWaitForm()
             End If
         End Function
 

@@ -286,7 +286,7 @@ Public Class CLS_FactoryDemos_BAL
                         CurrentId = CurrentId.Replace("]", "")
                     End If
                 Next
-                App = CInt(CurrentId) + 1
+                If CurrentId <> "" Then App = CInt(CurrentId) + 1
             End If
 
             Dim Sb As New Text.StringBuilder
@@ -306,7 +306,7 @@ Public Class CLS_FactoryDemos_BAL
             IO.File.AppendAllLines(PathAppControl, Sb.ToString.TrimEnd.TrimEnd.Split(vbNullChar), System.Text.Encoding.GetEncoding("UTF-16"))
         Catch ex As Exception
             Try
-                IO.File.WriteAllLines(PathAppControl, CurrentArray)
+                IO.File.WriteAllLines(PathAppControl, CurrentArray, System.Text.Encoding.GetEncoding("UTF-16"))
             Catch ex_2 As Exception
             End Try
             Throw ex
@@ -393,11 +393,11 @@ Public Class CLS_FactoryDemos_BAL
             For Each Item As String In listedStrings
                 output += Item
             Next
-            IO.File.WriteAllText(PathAppControl, output)
+            IO.File.WriteAllText(PathAppControl, output, System.Text.Encoding.GetEncoding("UTF-16"))
             Return True
         Catch ex As Exception
             Try
-                IO.File.WriteAllLines(PathAppControl, CurrentArray)
+                IO.File.WriteAllLines(PathAppControl, CurrentArray, System.Text.Encoding.GetEncoding("UTF-16"))
             Catch
             End Try
             Throw ex
@@ -503,7 +503,7 @@ Public Class CLS_FactoryDemos_BAL
                     CLS_ActiveDirectory_BAL.DeleteUser(RequestDemoInfo.UserAD, CuentaEmuladorInfo.Domain, CuentaEmuladorInfo.UserAD, CuentaEmuladorInfo.PasswordAD)
                 End If
 
-                If (CLS_ActiveDirectory_BAL.CountUsersInGroup(RequestDemoInfo.Licencia.Replace("-", ""), CuentaEmuladorInfo.Domain, CuentaEmuladorInfo.UserAD, CuentaEmuladorInfo.PasswordAD) = 1) Then
+                If (CLS_ActiveDirectory_BAL.CountUsersInGroup(RequestDemoInfo.Licencia.Replace("-", ""), CuentaEmuladorInfo.Domain, CuentaEmuladorInfo.UserAD, CuentaEmuladorInfo.PasswordAD) = 0) Then
                     CLS_ActiveDirectory_BAL.DeleteGroup(RequestDemoInfo.Licencia.Replace("-", ""), CuentaEmuladorInfo.Domain, CuentaEmuladorInfo.UserAD, CuentaEmuladorInfo.PasswordAD)
                 End If
 
@@ -515,6 +515,7 @@ Public Class CLS_FactoryDemos_BAL
 
             Return True
         Catch ex As Exception
+            If ConfigBackup IsNot Nothing Then PROCNASA.GLOBAL.CONFIG = ConfigBackup
             Throw New Exception($"DeleteDemo: {ex.Message}")
         End Try
     End Function
