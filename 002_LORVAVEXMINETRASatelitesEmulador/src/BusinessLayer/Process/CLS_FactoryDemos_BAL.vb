@@ -567,6 +567,7 @@ Public Class CLS_FactoryDemos_BAL
 
             Return True
         Catch ex As Exception
+            PROCNASA.GLOBAL.CONFIG = ConfigBackup
             Throw ex
         End Try
     End Function
