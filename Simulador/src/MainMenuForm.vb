@@ -3,7 +3,7 @@ Imports LORVAVEX.MINETRA.WinForms
 Public Class MainMenuForm
     Inherits MinetraMainMenuRibbonMDIForm
 
-    Private Sub ChkButtonItem2_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles ChkBarButtonItem.ItemClick
+    Private Sub ChkBarButtonItem_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles ChkBarButtonItem.ItemClick
         Me.ExecuteOption("CHK")
     End Sub
 

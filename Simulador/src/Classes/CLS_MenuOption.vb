@@ -85,12 +85,12 @@ Public Class CLS_MenuOption
             ' Connect has no timeout, so this blocks until the listening process has created the
             ' pipe.
             ClientStream.Connect()
-            Dim BussinessLayer = New CHK_Simulador
+            Dim ChkBAL = New CHK_Simulador
 
             ' The handler is attached after Connect, so no progress message can be written to an
             ' unconnected pipe.
-            AddHandler BussinessLayer.ProgressPercent, AddressOf ProgressPercent
-            BussinessLayer.ExecuteAssemblyBookStructure()
+            AddHandler ChkBAL.ProgressPercent, AddressOf ProgressPercent
+            ChkBAL.ExecuteAssemblyBookStructure()
         Catch ex As Exception
             ' Failures are reported as "[ERROR]:" followed by the exception message.
             SendMessage(String.Format("[ERROR]:{0}", ex.Message))
@@ -103,13 +103,13 @@ Public Class CLS_MenuOption
 
     Private Sub ExecuteCHK()
         If MessageBox.Show("¿Confirma que desea ejecutar el proceso de verificación de tablas?", "Emulador LORVAVEX", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
-            Dim BussinessLayer = New CHK_Simulador
+            Dim ChkBAL = New CHK_Simulador
             ' The progress form is shown modeless, and the check then runs on the same UI thread.
-            Dim frmProgress = New xFrmProgress(BussinessLayer.ProgressTable)
+            Dim frmProgress = New xFrmProgress(ChkBAL.ProgressTable)
             frmProgress.Show()
 
             Try
-                BussinessLayer.ExecuteAssemblyBookStructure()
+                ChkBAL.ExecuteAssemblyBookStructure()
             Finally
                 frmProgress.Close()
             End Try
@@ -140,8 +140,8 @@ Public Class CLS_MenuOption
 
     Private Sub CreateDemo()
 
-        Dim senderForm1 As New Form
-        SplashScreenManager.ShowForm(senderForm1, GetType(WaitForm1), True, True, False)
+        Dim SplashOwnerForm As New Form
+        SplashScreenManager.ShowForm(SplashOwnerForm, GetType(WaitForm1), True, True, False)
 
         If SplashScreenManager.Default IsNot Nothing Then
             ' ShowWaitForm is called only when no splash form is visible yet, so a second one is
@@ -167,7 +167,7 @@ Public Class CLS_MenuOption
                 SplashScreenManager.Default.CloseWaitForm()
             End If
         End If
-        senderForm1.Dispose()
+        SplashOwnerForm.Dispose()
 
 
     End Sub
@@ -237,8 +237,6 @@ Public Class CLS_MenuOption
     Private Sub ViewDetailsDemo()
         If Me.ParameterList.Count > 0 Then
             Try
-                ' IsNumeric accepts decimals, and CInt rounds them to even: "2.5" gives 2 and
-                ' "3.5" gives 4.
                 If IsNumeric(Me.ParameterList(0)) Then
 
                     Dim xHLP = New EmuladorLORVAVEX.Forms.DemoDetailsForm
@@ -257,18 +255,18 @@ Public Class CLS_MenuOption
 
     Private Sub GeneralConfig()
 
-        Dim x = New LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.CLS_BookInfo
+        Dim BookInfo As LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.CLS_BookInfo
 
         With New LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer.CLS_Book
             ' This is not in a Try, so a failure here is reported by PerformOption.
-            x = .GetBook("Config_Emulador")
+            BookInfo = .GetBook("Config_Emulador")
         End With
 
         With New eBook.xEBC110014
             .OnlyOneDocument = True
-            .BookId = x.Id
+            .BookId = BookInfo.Id
             ' One below the book's ActualFolio; for example, ActualFolio 8 opens document 7.
-            .DocumentNumber = x.ActualFolio - 1
+            .DocumentNumber = BookInfo.ActualFolio - 1
 
             .ShowDialog()
 
@@ -280,7 +278,6 @@ Public Class CLS_MenuOption
         Try
             Dim BAL = New LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer.CLS_Control_DemosBAL
 
-            ' The success message appears only when the update returns True.
             If BAL.UpdateRequestDemos() Then
                 MessageBox.Show("Proceso de actualización terminado correctamente.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If

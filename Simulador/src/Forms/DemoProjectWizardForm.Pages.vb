@@ -56,7 +56,7 @@ Partial Public Class DemoProjectWizardForm
 
 #End Region
 
-    Private Sub xENC020001_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub DemoProjectWizardForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         FormNameBarStaticItem.Caption = Me.Name
 
         Me.NavBarGroup1.Expanded = False
@@ -64,7 +64,7 @@ Partial Public Class DemoProjectWizardForm
         ' The splash is created once per load and tied to this form.
         Splash = New CTRL_LoadingSplash(Me, CTRL_LoadingSplash.eLoadingType.Estandar, HorzAlignment.Center)
 
-        ' For Client users, the base server, user and password fields are hidden, along with the
+        ' For Cliente users, the base server, user and password fields are hidden, along with the
         ' path fields and the project id.
         If m_TipoUsuario = CLS_Enum.OriginType.Cliente Then
             BaseServerLayoutControlItem.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
@@ -123,7 +123,6 @@ Partial Public Class DemoProjectWizardForm
                     ' web service returned.
                     ControlDemoInfo.RequestId = iRequestId
 
-                    Dim iControlDemos_BAL As New CLS_Control_DemosBAL
                     m_IdDemo = ControlDemoBAL.Save(ControlDemoInfo)
 
                 End If
@@ -178,7 +177,7 @@ Partial Public Class DemoProjectWizardForm
 
     End Sub
 
-    Private Sub TextEditNombreProcBase_Properties_Click(sender As Object, e As EventArgs) Handles TextEditNombreProcBase.Click
+    Private Sub TextEditNombreProcBase_Click(sender As Object, e As EventArgs) Handles TextEditNombreProcBase.Click
         LoadProjectsToControl()
     End Sub
 
@@ -235,8 +234,8 @@ Partial Public Class DemoProjectWizardForm
                 Return False
             End If
 
-            ' Only Internal users must supply the base server, user and password. Every other
-            ' type, including Client, goes through the Else branch, which skips those three checks
+            ' Only Administrador users must supply the base server, user and password. Every other
+            ' type, including Cliente, goes through the Else branch, which skips those three checks
             ' but otherwise asks for the same fields.
             If m_TipoUsuario = CLS_Enum.OriginType.Administrador Then
                 If String.IsNullOrEmpty(TextEditDirMinetraBase.Text) Then

@@ -145,7 +145,6 @@ Partial Public Class DemoProjectWizardForm
             TextEditNewNeBook.Text = String.Format("dbE_{0}_{1}{2}{3}", TextEditNombreProcBase.Text.Replace(" ", ""), HH, MM, SS)
             TextEditNewNConf.Text = String.Format("dbS_{0}_{1}{2}{3}", TextEditNombreProcBase.Text.Replace(" ", ""), HH, MM, SS)
             TextEditNewNPass.Text = String.Format("dbP_{0}_{1}{2}{3}", TextEditNombreProcBase.Text.Replace(" ", ""), HH, MM, SS)
-            ' Seeds Rnd from the system timer so repeated calls do not return the same sequence.
             Randomize()
             ' Project key is the first three characters of the main project key plus one digit
             ' from 0 to 8, because Int(9 * Rnd()) never reaches 9. For example, a key of "ABCDE"
@@ -154,9 +153,8 @@ Partial Public Class DemoProjectWizardForm
             ' The demo name suffix is a whole number from 0 to 99.
             NombreProyecto = String.Format("{0}_{1}", TextEditNombreProcBase.Text, CInt(Int((100 * Rnd()) + 0)))
 
-            Dim ConfigDBInfo As New CLS_Config_EmuladorInfo
+            Dim ConfigDBInfo As CLS_Config_EmuladorInfo
             Dim ConfigDBBAL As New CLS_Config_EmuladorBAL
-            Dim ControlBAL As New CLS_Control_DemosBAL
 
             ConfigDBInfo = ConfigDBBAL.LoadGeneralConfiguracion
 

@@ -27,10 +27,6 @@ Partial Public Class DemoProjectWizardForm
     Friend WithEvents LayoutControlItem30 As DevExpress.XtraLayout.LayoutControlItem
     Friend WithEvents LayoutControlItem29 As DevExpress.XtraLayout.LayoutControlItem
 
-    ''' <summary>
-    ''' These objects are created per form instance, before the constructor body runs, so two open
-    ''' wizards never share them.
-    ''' </summary>
     Dim ProyectosBaseBAL As New CLS_Proyectos_BaseBAL
     Dim ConfigDefaultBAL As New CLS_Config_EmuladorBAL
     Dim ConfigDefaultInfo As New CLS_Config_EmuladorInfo
@@ -38,31 +34,13 @@ Partial Public Class DemoProjectWizardForm
     Dim ControlDemoBAL As New CLS_Control_DemosBAL
     Dim LicenseServiceProxy As New CLS_LicenseServiceProxy
     Dim LicenseInfo As New CLS_LicenseInfo
-    ''' <summary>
-    ''' Projects and DTProjects start as Nothing and stay so until assigned, so any read before
-    ''' loading must expect Nothing.
-    ''' </summary>
     Private Projects As List(Of CLS_ProjectInfo)
     Private DTProjects As DataTable
-    ''' <summary>
-    ''' Splash is Nothing until a loading splash is created for it.
-    ''' </summary>
     Dim Splash As CTRL_LoadingSplash
-    ''' <summary>
-    ''' These public fields default to 0 until the caller sets them, so 0 means not set by the
-    ''' caller.
-    ''' </summary>
     Public m_TipoUsuario As Integer
     Public m_IdDemo As Integer
-    ''' <summary>
-    ''' Valid starts False and keeps that value until the form code sets it.
-    ''' </summary>
     Dim Valid As Boolean = False
 
-    ''' <summary>
-    ''' InitializeComponent creates every control declared above. No control field may be touched
-    ''' before it runs. The field initializers below have already run by then.
-    ''' </summary>
     Public Sub New()
         InitializeComponent()
     End Sub
@@ -70,12 +48,7 @@ Partial Public Class DemoProjectWizardForm
     'Form reemplaza a Dispose para limpiar la lista de componentes.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' The Finally block makes the base form's Dispose run even if disposing the designer
-        ' components throws, so the form's own handles are still released.
         Try
-            ' When disposing is False the call comes from finalization, and the components are
-            ' left alone. The field is Nothing when the designer created no components that need
-            ' disposing.
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If

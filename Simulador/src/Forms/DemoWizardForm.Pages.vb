@@ -8,7 +8,7 @@ Partial Public Class DemoWizardForm
     Inherits LORVAVEX.MINETRA.WinForms.eBookGeneralRibbonForm
 
     ''' <summary>
-    ''' Stored as an Integer in m_TipoUsuario, which Load compares directly with 1.
+    ''' Stored as an Integer in m_TipoUsuario.
     ''' </summary>
     Public Property TipoUsuario() As LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.EntityObjects.CLS_Enum.OriginType
         Get
@@ -28,7 +28,7 @@ Partial Public Class DemoWizardForm
         End Set
     End Property
 
-    Private Sub xENC020001_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub DemoWizardForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' The status bar caption shows the form's Name.
         FormNameBarStaticItem.Caption = Name
@@ -38,8 +38,8 @@ Partial Public Class DemoWizardForm
         ' first.
         Splash = New CTRL_LoadingSplash(Me, CTRL_LoadingSplash.eLoadingType.Linear, DevExpress.Utils.HorzAlignment.Center)
 
-        ' When m_TipoUsuario is 1, the server, user and password layout items are hidden.
-        If m_TipoUsuario = 1 Then
+        ' For Cliente users, the server, user and password layout items are hidden.
+        If m_TipoUsuario = CLS_Enum.OriginType.Cliente Then
             LayoutControlItemServidor.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
             LayoutControlItemUsuario.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
             LayoutControlItempass.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
@@ -77,8 +77,6 @@ Partial Public Class DemoWizardForm
                 End If
 
                 e.Valid = False
-
-                Dim ConfigBAL As New LORVAVEX.MINETRA.Satelites.EmuladorLORVAVEXCore.BusinessLayer.CLS_Control_DemosBAL
 
                 ' SetProjectDemo must fill ControlDemoInfo before Save; Save returns the new demo
                 ' id, and any value of zero or less is reported as a cancelled process.

@@ -25,10 +25,10 @@ Partial Public Class DemoWizardForm
                 MessageBox.Show("Falta definir el nombre proyecto base.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return False
             End If
-            ' User type 0 must also give the base server, user and password. Other types skip
-            ' those three fields, which matches LoadProjectsToControl filling them only for type
-            ' 0.
-            If Me.m_TipoUsuario = 0 Then
+            ' Administrador users must also give the base server, user and password. Other types
+            ' skip those three fields, which matches LoadProjectsToControl filling them only for
+            ' Administrador.
+            If Me.m_TipoUsuario = CLS_Enum.OriginType.Administrador Then
                 If (String.IsNullOrEmpty(Me.TextEditDirMinetraBase.Text)) Then
                     MessageBox.Show("Falta definir el directorio minetra base.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Return False
@@ -275,9 +275,9 @@ Partial Public Class DemoWizardForm
             Me.TextEditIdProject.Text = CType(FilaSeleccionada("IdProject"), String)
             Me.MemoEditDescripcion.Text = CType(FilaSeleccionada("Descripcion"), String)
             Me.TextEditproductos.Text = CType(FilaSeleccionada("Productos"), String)
-            ' Base database credentials are copied only for user type 0, the only type whose
+            ' Base database credentials are copied only for Administrador, the only type whose
             ' validation requires them.
-            If Me.m_TipoUsuario = 0 Then
+            If Me.m_TipoUsuario = CLS_Enum.OriginType.Administrador Then
                 Me.TextEditServidorBase.Text = CType(FilaSeleccionada("DB_Server"), String)
                 Me.TextEditUsuarioBase.Text = CType(FilaSeleccionada("DB_User"), String)
                 Me.TextEditContraseñaBase.Text = CType(FilaSeleccionada("DB_Pass"), String)
@@ -339,9 +339,8 @@ Partial Public Class DemoWizardForm
             ' The suffix is 0–99. The base name keeps its spaces here, unlike the database names.
             NameProy_Demo = $"{Me.TextEditNombreProcBase.Text}_{CInt(Int(100 * Rnd() + 0))}"
 
-            Dim Settings_Minetra = New CLS_Config_EmuladorInfo
+            Dim Settings_Minetra As CLS_Config_EmuladorInfo
             Dim Settings_MinetraBAL = New CLS_Config_EmuladorBAL
-            Dim Demo_MinetraBAL = New CLS_Control_DemosBAL
 
             Settings_Minetra = Settings_MinetraBAL.LoadGeneralConfiguracion
 
@@ -355,7 +354,7 @@ Partial Public Class DemoWizardForm
             ' The demos folder sits beside the startup folder. For example, startup "C:\App\bin"
             ' gives "C:\App\Minetra Demos".
             Dim Path As String = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(Application.StartupPath), "Minetra Demos")
-            ' This only builds the path string; the shown code creates no directory.
+            ' This only builds the path string; no directory is created.
             DirMinetra = Me.CreateNewDirDemo(Application.StartupPath, Path, Cveproject)
 
             ' Requires ControlDemoInfo to exist already. If it is Nothing, this throws and
@@ -365,9 +364,7 @@ Partial Public Class DemoWizardForm
             Me.TextEditCveProyecto.Text = Cveproject
             Me.TextEditNombreProyDemo.Text = NameProy_Demo
             Me.TextEditRutaMinetra.Text = DirMinetra
-            ' The global user must be a CLS_ELEMENTO, or the cast throws.
-            Me.TextEditCorreo.Text = CType(LORVAVEX.PROCNASA.[GLOBAL].gUsuario,
-                                           LORVAVEX.PROCNASA.Classes.CLS_ELEMENTO).Correo
+            Me.TextEditCorreo.Text = LORVAVEX.PROCNASA.[GLOBAL].gUsuario.Correo
 
             Me.TextEditLicencia.Text = LORVAVEX.PROCNASA.[GLOBAL].CONFIG.LicenseSerial
             Me.TextEditUsuario_Demo.Text = LORVAVEX.PROCNASA.[GLOBAL].CONFIG.Username
@@ -395,8 +392,8 @@ Partial Public Class DemoWizardForm
 
             ' Reads the last character. An empty DirDest makes Mid throw (start 0), which is
             ' rethrown as a CreateNewDirDemo error.
-            Dim ObtenerEspacio As String = Mid(DirDest, DirDest.Length, 1)
-            If ObtenerEspacio <> "\" Then
+            Dim LastChar As String = Mid(DirDest, DirDest.Length, 1)
+            If LastChar <> "\" Then
                 DirDest = DirDest & "\"
             End If
 

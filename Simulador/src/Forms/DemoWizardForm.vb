@@ -43,10 +43,6 @@ Namespace Forms
 
 #Region "Variables Locales"
 
-        ''' <summary>
-        ''' Both start as Nothing, not an empty list or an empty table. Code that reads them before
-        ''' they are filled must allow for Nothing.
-        ''' </summary>
         Dim Projects As List(Of CLS_ProjectInfo)
         Dim DTProjects As DataTable
 
@@ -55,10 +51,6 @@ Namespace Forms
 
 
 #Region "Objetos de Loading"
-        ''' <summary>
-        ''' The splash field is private through Dim, and the callback is declared Private
-        ''' explicitly, so both have the same access. Neither is created by these declarations.
-        ''' </summary>
         Dim Splash As CTRL_LoadingSplash
         Private Callback As CLS_BackgroundCallBack
 #End Region
@@ -66,10 +58,6 @@ Namespace Forms
 
 #Region "Propiedades"
 
-        ''' <summary>
-        ''' These are public fields, not properties, so a caller assigns them directly and nothing
-        ''' runs on assignment. Both read 0 until a caller sets them.
-        ''' </summary>
         Public m_TipoUsuario As Integer
         Public m_IdDemo As Integer
 

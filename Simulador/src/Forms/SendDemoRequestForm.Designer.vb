@@ -25,7 +25,7 @@ Partial Class SendDemoRequestForm
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(SendDemoRequestForm))
         Me.LayoutControl1 = New DevExpress.XtraLayout.LayoutControl()
-        Me.UpdateDemosSimpleButton = New DevExpress.XtraEditors.SimpleButton()
+        Me.UpdateProjectsSimpleButton = New DevExpress.XtraEditors.SimpleButton()
         Me.DescriptionBaseProjectMemoEdit = New DevExpress.XtraEditors.MemoEdit()
         Me.ProductsTextEdit = New DevExpress.XtraEditors.TextEdit()
         Me.UserTextEdit = New DevExpress.XtraEditors.TextEdit()
@@ -98,7 +98,7 @@ Partial Class SendDemoRequestForm
         '
         'LayoutControl1
         '
-        Me.LayoutControl1.Controls.Add(Me.UpdateDemosSimpleButton)
+        Me.LayoutControl1.Controls.Add(Me.UpdateProjectsSimpleButton)
         Me.LayoutControl1.Controls.Add(Me.DescriptionBaseProjectMemoEdit)
         Me.LayoutControl1.Controls.Add(Me.ProductsTextEdit)
         Me.LayoutControl1.Controls.Add(Me.UserTextEdit)
@@ -115,14 +115,14 @@ Partial Class SendDemoRequestForm
         Me.LayoutControl1.TabIndex = 0
         Me.LayoutControl1.Text = "LayoutControl1"
         '
-        'UpdateDemosSimpleButton
+        'UpdateProjectsSimpleButton
         '
-        Me.UpdateDemosSimpleButton.Location = New System.Drawing.Point(633, 45)
-        Me.UpdateDemosSimpleButton.Name = "UpdateDemosSimpleButton"
-        Me.UpdateDemosSimpleButton.Size = New System.Drawing.Size(143, 22)
-        Me.UpdateDemosSimpleButton.StyleController = Me.LayoutControl1
-        Me.UpdateDemosSimpleButton.TabIndex = 5
-        Me.UpdateDemosSimpleButton.Text = "Actualizar proyectos"
+        Me.UpdateProjectsSimpleButton.Location = New System.Drawing.Point(633, 45)
+        Me.UpdateProjectsSimpleButton.Name = "UpdateProjectsSimpleButton"
+        Me.UpdateProjectsSimpleButton.Size = New System.Drawing.Size(143, 22)
+        Me.UpdateProjectsSimpleButton.StyleController = Me.LayoutControl1
+        Me.UpdateProjectsSimpleButton.TabIndex = 5
+        Me.UpdateProjectsSimpleButton.Text = "Actualizar proyectos"
         '
         'DescriptionBaseProjectMemoEdit
         '
@@ -230,7 +230,7 @@ Partial Class SendDemoRequestForm
         '
         'LayoutControlItem2
         '
-        Me.LayoutControlItem2.Control = Me.UpdateDemosSimpleButton
+        Me.LayoutControlItem2.Control = Me.UpdateProjectsSimpleButton
         Me.LayoutControlItem2.Location = New System.Drawing.Point(609, 0)
         Me.LayoutControlItem2.MaxSize = New System.Drawing.Size(147, 26)
         Me.LayoutControlItem2.MinSize = New System.Drawing.Size(147, 26)
@@ -369,7 +369,7 @@ Partial Class SendDemoRequestForm
 
     End Sub
     Friend WithEvents LayoutControl1 As DevExpress.XtraLayout.LayoutControl
-    Friend WithEvents UpdateDemosSimpleButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents UpdateProjectsSimpleButton As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents DescriptionBaseProjectMemoEdit As DevExpress.XtraEditors.MemoEdit
     Friend WithEvents ProductsTextEdit As DevExpress.XtraEditors.TextEdit
     Friend WithEvents UserTextEdit As DevExpress.XtraEditors.TextEdit

@@ -79,10 +79,10 @@ Public Class SendDemoRequestForm
     End Sub
 
     ''' <summary>
-    ''' Despite its name, this handles DoubleClick. The editor is read-only, so double-click and the
-    ''' edit button are the only ways to open the project picker.
+    ''' The editor is read-only, so double-click and the edit button are the only ways to open the
+    ''' project picker.
     ''' </summary>
-    Private Sub NameBaseProjectTextEdit_EditValueChanged(sender As Object, e As EventArgs) Handles NameBaseProjectTextEdit.DoubleClick
+    Private Sub NameBaseProjectTextEdit_DoubleClick(sender As Object, e As EventArgs) Handles NameBaseProjectTextEdit.DoubleClick
         Try
             HelpProjects()
         Catch ex As Exception
@@ -98,7 +98,7 @@ Public Class SendDemoRequestForm
         End Try
     End Sub
 
-    Private Sub UpdateDemosSimpleButton_Click(sender As Object, e As EventArgs) Handles UpdateDemosSimpleButton.Click
+    Private Sub UpdateProjectsSimpleButton_Click(sender As Object, e As EventArgs) Handles UpdateProjectsSimpleButton.Click
         If bEnableEvents Then
             bEnableEvents = False
             Try
