@@ -22,10 +22,10 @@ Public Class DialogWatcher
 
     Private Sub Ticker_Tick(sender As Object, e As EventArgs) Handles Ticker.Tick
         For Each form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible AndAlso Not Handled.Contains(f)).ToList()
-            Dim text = form.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            If text IsNot Nothing Then
+            Dim textField = form.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            If textField IsNot Nothing Then
                 Handled.Add(form)
-                Shown.Add(CStr(text.GetValue(form)))
+                Shown.Add(CStr(textField.GetValue(form)))
                 form.DialogResult = Answer
                 form.Close()
                 Continue For

@@ -78,9 +78,9 @@ Public Class FactoryTests
         Assert.That(demo.PasswordAD, [Is].Not.EqualTo(firstPassword))
 
         Dim ini = Path.Combine(Config.PathTSplus, "AppControl.ini")
-        Assert.That(Function() factory.PublichApplicationTSplus(demo, Config), Throws.Exception.With.Message.EqualTo("No se encontro el archivo de configuración"))
+        Assert.That(Function() factory.PublishApplicationTSplus(demo, Config), Throws.Exception.With.Message.EqualTo("No se encontro el archivo de configuración"))
         File.WriteAllLines(ini, {"[App1]", "appname=Otro"}, Text.Encoding.Unicode)
-        Assert.That(factory.PublichApplicationTSplus(demo, Config), [Is].True)
+        Assert.That(factory.PublishApplicationTSplus(demo, Config), [Is].True)
         Dim lines = File.ReadAllLines(ini)
         Assert.That(lines, Has.Member("[App2]").And.Member("appname=Mi Demo").And.Member("users=corp\juan_LLLL").And.Member("groups=corp\LLLLMMMMNNNNOOOO"))
         Assert.That(File.ReadAllLines(Path.Combine(Config.PathTSplus, "AppControl_bak.ini")), [Is].EqualTo({"[App1]", "appname=Otro"}))
@@ -88,7 +88,7 @@ Public Class FactoryTests
         Assert.That(factory.GenerateUrl(demo, Config), [Is].True)
         Assert.That(demo.AccessLink, Does.StartWith("http://demos.example/software/html5.html?user=juan_LLLL&pwd=" & demo.PasswordAD & "&program="))
         Assert.That(demo.Disponible, [Is].True)
-        factory.PublichApplicationTSplus(demo, Config)
+        factory.PublishApplicationTSplus(demo, Config)
         Assert.That(File.ReadAllLines(ini), [Is].EqualTo(lines))
     End Sub
 

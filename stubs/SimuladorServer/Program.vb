@@ -26,13 +26,13 @@ Module Program
         Console.WriteLine($"Simulador web service on {ConfigurationManager.AppSettings("Prefix")}")
         While True
             Dim context = listener.GetContext()
-            Dim status = 200, reply As XElement
+            Dim status = HttpStatusCode.OK, reply As XElement
             Try
                 Dim envelope = XDocument.Load(context.Request.InputStream)
                 Dim header = envelope.Root.Element(Soap + "Header")?.Element(Tempuri + "AuthHeader")
                 reply = Handle(envelope.Root.Element(Soap + "Body").Elements().First(), header)
             Catch ex As Exception
-                status = 500
+                status = HttpStatusCode.InternalServerError
                 reply = New XElement(Soap + "Fault", New XElement("faultcode", "soap:Server"), New XElement("faultstring", ex.Message))
             End Try
             Dim bytes = Text.Encoding.UTF8.GetBytes(New XDocument(New XElement(Soap + "Envelope", New XAttribute(XNamespace.Xmlns + "soap", Soap), New XElement(Soap + "Body", reply))).ToString())

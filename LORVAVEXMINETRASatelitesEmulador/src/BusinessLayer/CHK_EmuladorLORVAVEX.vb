@@ -47,8 +47,6 @@ Public Class CHK_EmuladorLORVAVEX
             Call CreateTemplate()
 
             Call CreateReports()
-            ' Success always returns 1. Any failure leaves through the Catch and never returns a
-            ' value.
             Return 1
         Catch ex As Exception
             Throw New Exception(ex.Message)
@@ -80,8 +78,8 @@ Public Class CHK_EmuladorLORVAVEX
         Dim ProyectosBaseBal As New CLS_Proyectos_BaseBAL
         BookStrList.Add(ProyectosBaseBal.GetBookStructure(m_AssemblyName))
 
-        Dim ProyectosLorvavexBal As New CLS_ProductosLORVAVEX_BAL
-        BookStrList.Add(ProyectosLorvavexBal.GetBookStructure(m_AssemblyName))
+        Dim ProductosLorvavexBal As New CLS_ProductosLORVAVEX_BAL
+        BookStrList.Add(ProductosLorvavexBal.GetBookStructure(m_AssemblyName))
 
         Dim RequestDemosBal As New CLS_RequestDemos_BAL
         BookStrList.Add(RequestDemosBal.GetBookStructure(m_AssemblyName))
@@ -137,10 +135,6 @@ Public Class CHK_EmuladorLORVAVEX
             ' Entries created during this run are not found by later lookups. Lookups match on
             ' caption alone, whatever the parent.
             Dim CurrentMenus As List(Of CLS_MenuInfo) = MenuBAL.FindBy(MenuFind)
-            Dim ReportBal As New CLS_ReportBAL
-            Dim BookBal As New CLS_Book
-
-            Dim SubsetBal As New CLS_SubSet
             Dim ICBal As New CLS_IntegradorConfigBAL
             Dim ICEntry As CLS_IntegradorConfigInfo = ICBal.GetEntityObject("eIntegradorEmployee")
 
@@ -151,12 +145,12 @@ Public Class CHK_EmuladorLORVAVEX
 
             Dim idMenuConfig As Integer = CreateMenuItem(MenuBAL, CurrentMenus, idMenuEmulador, "Configuración", "", m_AssemblyName)
             Dim idMenuInit As Integer = CreateMenuItem(MenuBAL, CurrentMenus, idMenuConfig, "Inicializa Sistema", "", m_AssemblyName)
-            Dim idOptionConfig1 As Integer = CreateMenuOption(MenuBAL, CurrentMenus, idMenuInit, "Configuración General", "", "EXE", String.Format("{0}", m_DefaultEmuladorExe), "&USR &PASS ENI", CLS_Image.ConvertImageToByteArray(My.Resources.Configuration_Wizard, Imaging.ImageFormat.Png), "", m_AssemblyName)
+            Dim idOptionConfig1 As Integer = CreateMenuOption(MenuBAL, CurrentMenus, idMenuInit, "Configuración General", "", "EXE", m_DefaultEmuladorExe, "&USR &PASS ENI", CLS_Image.ConvertImageToByteArray(My.Resources.Configuration_Wizard, Imaging.ImageFormat.Png), "", m_AssemblyName)
             Dim idMenuConfigB As Integer = CreateMenuItem(MenuBAL, CurrentMenus, idMenuConfig, "Configuración Básica", "", m_AssemblyName)
             ' This caption is the same as the option under "Inicializa Sistema". On a run where
             ' CurrentMenus already holds that caption, both calls resolve to the first matching
             ' Id.
-            Dim idOptionConfig1B As Integer = CreateMenuOption(MenuBAL, CurrentMenus, idMenuConfigB, "Configuración General", "", "EXE", String.Format("{0}", m_DefaultEmuladorExe), "&USR &PASS ENI", CLS_Image.ConvertImageToByteArray(My.Resources.Configuration_Wizard, Imaging.ImageFormat.Png), "", m_AssemblyName)
+            Dim idOptionConfig1B As Integer = CreateMenuOption(MenuBAL, CurrentMenus, idMenuConfigB, "Configuración General", "", "EXE", m_DefaultEmuladorExe, "&USR &PASS ENI", CLS_Image.ConvertImageToByteArray(My.Resources.Configuration_Wizard, Imaging.ImageFormat.Png), "", m_AssemblyName)
 
             Dim ControlDemosBal As New CLS_Control_DemosBAL
             Dim defControlDemos As CLS_SubsetInfo = ControlDemosBal.GetOrCreateSubsetControlDemos
@@ -235,7 +229,7 @@ Public Class CHK_EmuladorLORVAVEX
 
             Dim PageId As Integer
             Dim GroupId As Integer
-            Dim MenuOptions As List(Of String) = New List(Of String)
+            Dim MenuOptions As List(Of String)
 
             Dim RibbonConfigurationBAL As New CLS_RibbonConfiguration
 

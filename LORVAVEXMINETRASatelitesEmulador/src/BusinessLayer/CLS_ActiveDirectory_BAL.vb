@@ -159,11 +159,11 @@ Namespace BusinessLayer
                 Using DomainContext As PrincipalContext = New PrincipalContext(ContextType.Domain, Server.Split("."c)(0), GetDomainConfig(Server), UserAdmin, Password)
 
                     ' Find User by the UserNameFilter
-                    Dim u As UserPrincipal = UserPrincipal.FindByIdentity(DomainContext, IdentityType.SamAccountName, UserAD)
+                    Dim User As UserPrincipal = UserPrincipal.FindByIdentity(DomainContext, IdentityType.SamAccountName, UserAD)
 
                     ' If the account is not found, this call fails and the caller gets the wrapped
                     ' exception rather than False.
-                    u.Delete()
+                    User.Delete()
                     Return True
                 End Using
             Catch ex As Exception
@@ -177,11 +177,11 @@ Namespace BusinessLayer
 
 
                     ' Find Group by the GroupNameFilter
-                    Dim missGroup As GroupPrincipal = GroupPrincipal.FindByIdentity(DomainContext, GroupName)
+                    Dim Group As GroupPrincipal = GroupPrincipal.FindByIdentity(DomainContext, GroupName)
 
                     ' A missing group counts as 0. Members holds only direct members, of any principal
                     ' type.
-                    Return If(missGroup IsNot Nothing, missGroup.Members.Count, 0)
+                    Return If(Group IsNot Nothing, Group.Members.Count, 0)
                 End Using
             Catch ex As Exception
                 Throw New Exception(String.Format("CountUsersInGroup: {0}", ex.Message))
@@ -193,10 +193,10 @@ Namespace BusinessLayer
                 Using DomainContext As PrincipalContext = New PrincipalContext(ContextType.Domain, Server.Split("."c)(0), GetDomainConfig(Server), UserAdmin, Password)
 
                     ' Find group by the GroupNameFilter
-                    Dim missGroup As GroupPrincipal = GroupPrincipal.FindByIdentity(DomainContext, GroupName)
+                    Dim Group As GroupPrincipal = GroupPrincipal.FindByIdentity(DomainContext, GroupName)
 
                     ' If the group is not found, this call fails the same way as DeleteUser.
-                    missGroup.Delete()
+                    Group.Delete()
                     Return True
                 End Using
             Catch ex As Exception

@@ -32,7 +32,6 @@ Namespace BusinessLayer
             RequestDemosDAL = New DataLayer.CLS_RequestDemos_DAL
         End Sub
         Public Function GetOrCreateSubsetRequestsDemos() As CLS_SubsetInfo
-            GetOrCreateSubsetRequestsDemos = Nothing
             Dim subSetBAL As New CLS_SubSet
             Dim subsetInfo As CLS_SubsetInfo
             ' The subset is looked up by its code first, so repeated calls return the saved subset
@@ -42,18 +41,11 @@ Namespace BusinessLayer
                 Return subsetInfo
             End If
             Dim bookBAL As New CLS_Book
-            Dim bookInfo As CLS_BookInfo
-            bookInfo = bookBAL.GetBook(BookName)
             Dim bookId As Integer = bookBAL.GetId(BookName)
 
             'Si existe el libro inicializo opción.
             If bookId > 0 Then
                 ' Creo opción.
-                subsetInfo = New CLS_SubsetInfo
-
-                With subsetInfo
-                    .Processes = New List(Of CLS_SubsetProcessInfo)
-                End With
                 subsetInfo = New CLS_SubsetInfo
                 With subsetInfo
                     .AllowEdit = True
@@ -85,11 +77,10 @@ Namespace BusinessLayer
             ' With an IntegradorId of zero or less nothing is searched or saved.
             If IntegradorId > 0 Then
                 Dim ButtonVisual As New CLS_Button()
-                Dim ButtonInfo As New CLS_ButtonInfo()
+                Dim ButtonInfo As CLS_ButtonInfo
                 'Opción.
                 'se crea el botón
-                ButtonInfo = New CLS_ButtonInfo()
-                Dim listaBotones As List(Of CLS_ButtonInfo) = ButtonVisual.FindBy(ButtonInfo)
+                Dim listaBotones As List(Of CLS_ButtonInfo)
 
 
                 ButtonInfo = New CLS_ButtonInfo()
@@ -174,20 +165,20 @@ Namespace BusinessLayer
         End Function
 
         Public Function Save(ByVal Control_DemosInfo As CLS_Control_DemosInfo) As Integer
-            Dim userId As Integer = 0
+            Dim recordId As Integer = 0
             Try
                 If Not Control_DemosInfo Is Nothing Then
                     With Control_DemosInfo
                         ' Id 0 means a new record: the DAL insert supplies the new Id. Any other
                         ' Id updates that record and is returned unchanged.
                         If Control_DemosInfo.Id = 0 Then
-                            userId = RequestDemosDAL.Insert(Control_DemosInfo)
+                            recordId = RequestDemosDAL.Insert(Control_DemosInfo)
                         Else
                             RequestDemosDAL.Update(Control_DemosInfo)
-                            userId = .Id
+                            recordId = .Id
                         End If
                     End With
-                    Return userId
+                    Return recordId
                 Else
                     ' Passing Nothing is an error, not a no-op; it ends up in the Catch below like
                     ' any other failure.
@@ -265,7 +256,7 @@ Namespace BusinessLayer
             'entero para controlar las lineas (Y)
             Dim CoordsY As Double = 5
             ' A 16-unit line plus 4 units of spacing gives a 20-unit step between fields.
-            Dim LineHigh As Double = 16 + 4            'Entero que indica la altura de una línea
+            Dim LineHeight As Double = 16 + 4            'Entero que indica la altura de una línea
             'entero para controlar el tabindex
             Dim CoordsTabIndex As Double = 0
             ' Tab indexes go up in steps of 5: 5, 10, 15 and so on.
@@ -281,7 +272,7 @@ Namespace BusinessLayer
                 ' Y and tab index grow before the first field is placed, so the first field sits
                 ' at Y=25 with tab index 5, the second at Y=45 with tab index 10, and the nth at
                 ' Y=5+20n. Reordering the list above moves fields on screen and changes tab order.
-                CoordsY += LineHigh
+                CoordsY += LineHeight
                 CoordsTabIndex += LineTabIndex
                 templateField.Coord_X = 5
                 templateField.Coord_Y = CInt(CoordsY)

@@ -46,8 +46,6 @@ Namespace DataLayer
                     Return Nothing
                 End If
             Catch ex As Exception
-                ' Only the message is kept: the new Exception drops the original type and stack
-                ' trace. This pattern repeats in the other wrapped methods.
                 Dim msg As String = $"CLS_Config_EmuladorDAL.GetEntityObject: {ex.Message}"
                 Console.WriteLine(msg)
                 Throw New Exception(msg)
@@ -243,7 +241,6 @@ Namespace DataLayer
                 End If
                 Return 0
             Catch ex As Exception
-                ' Throw ex resets the stack trace to this line.
                 Throw ex
             End Try
         End Function
@@ -278,14 +275,13 @@ Namespace DataLayer
 
         Public Function LoadConfigurationDefault() As EntityObjects.CLS_Config_EmuladorInfo
             Try
-                Dim programa_bal As New BusinessLayer.CLS_Config_EmuladorBAL
-                Dim result As EntityObjects.CLS_Config_EmuladorInfo = programa_bal.LoadGeneralConfiguracion
+                Dim config_bal As New BusinessLayer.CLS_Config_EmuladorBAL
+                Dim result As EntityObjects.CLS_Config_EmuladorInfo = config_bal.LoadGeneralConfiguracion
                 ' Creates the record when nothing usable was loaded: Nothing, or an Id of 0 or
                 ' less.
                 If result Is Nothing OrElse Not result.Id > 0 Then
                     'toca crearla
-                    Dim id_project_principal As Integer = CInt(LORVAVEX.PROCNASA.GLOBAL.CONFIG.ProjectCode)
-                    Dim project As New CoreFoundation.Chk_Net.BusinessLayer.CLS_Project
+                    Dim id_project_principal As Integer = LORVAVEX.PROCNASA.GLOBAL.CONFIG.ProjectCode
                     Dim project_info As CoreFoundation.CHK_NET.EntityObjects.CLS_ProjectInfo = New Satelites.EmuladorLORVAVEXCore.BusinessLayer.CLS_FuncionesBAL().ProjectPrincipal(id_project_principal)
                     ' Without the main project nothing is created or saved, and the loaded value,
                     ' possibly Nothing or with Id 0, is returned as is.
@@ -308,7 +304,7 @@ Namespace DataLayer
                         End With
                         ' The value Save returns is not read. The object returned below is the one
                         ' built here.
-                        programa_bal.Save(result)
+                        config_bal.Save(result)
                     End If
                 End If
 

@@ -8,7 +8,6 @@ Imports LORVAVEX.PROCNASA.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.Chk_Net.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.MinetraLicenseService
 Imports System.IO
-Imports System.Xml
 Imports LORVAVEX.MINETRA.CoreFoundation.Estuder.EntityObjects
 Imports LORVAVEX.MINETRA.CoreFoundation.Estuder.BusinessLayer
 Imports LORVAVEX.PROCNASA.Classes
@@ -540,7 +539,7 @@ Namespace DataLayer
             LORVAVEX.PROCNASA.DataAccess.SqlHelper.RestoreDatabase(obj.DB_Ebook_Demo, obj.DB_Ebook_Base, _
                                                        DataDirectory, BackUpInforestore, ConnectionString)
 
-            Dim gconf As New CLS_Config_EmuladorInfo
+            Dim gconf As CLS_Config_EmuladorInfo
             Dim gconfbus As New CLS_Config_EmuladorBAL
             gconf = gconfbus.LoadGeneralConfiguracion()
 
@@ -707,8 +706,7 @@ Namespace DataLayer
     ' Create Project
     Public Function CreateProject(ByVal DemoInfo As CLS_Control_DemosInfo) As Boolean
 
-      Dim bus As New LORVAVEX.MINETRA.CoreFoundation.Chk_Net.BusinessLayer.CLS_Project
-      Dim ProjectInfo As New LORVAVEX.MINETRA.CoreFoundation.CHK_NET.EntityObjects.CLS_ProjectInfo
+      Dim ProjectInfo As LORVAVEX.MINETRA.CoreFoundation.CHK_NET.EntityObjects.CLS_ProjectInfo
 
       ' This ensures a trailing backslash. It changes the caller's DemoInfo, and the changed path
       ' is what UpdateCreateDemo later saves. Mid needs a start of at least 1, so an empty
@@ -821,7 +819,6 @@ Namespace DataLayer
 
         '***********************************************************
         ProgressRow.Message = "Paso 6: Guardamos la configuración del LORVAVEX.Sys..."
-        Dim xmlDoc As XmlDocument = New XmlDocument
         Application.DoEvents()
         ' From here on, PROCNASA.GLOBAL.CONFIG, which the whole process shares, points at the
         ' demo's databases and its Lorvavex.sys. Steps 7 to 9 read their connection strings from

@@ -63,9 +63,9 @@ Namespace DataLayer
                 Return Nothing
 
             Catch ex As Exception
-                Dim sMeg As String = String.Format("CLS_Proyectos_BaseDAL.GetEntityObject: {0}", ex.Message)
-                Console.WriteLine(sMeg)
-                Throw New Exception(sMeg)
+                Dim sMsg As String = String.Format("CLS_Proyectos_BaseDAL.GetEntityObject: {0}", ex.Message)
+                Console.WriteLine(sMsg)
+                Throw New Exception(sMsg)
             End Try
         End Function
 
@@ -104,9 +104,9 @@ Namespace DataLayer
 
 
             Catch ex As Exception
-                Dim sMeg As String = String.Format("CLS_Proyectos_BaseDAL.GetEntityObject: {0}", ex.Message)
-                Console.WriteLine(sMeg)
-                Throw New Exception(sMeg)
+                Dim sMsg As String = String.Format("CLS_Proyectos_BaseDAL.GetEntityObject: {0}", ex.Message)
+                Console.WriteLine(sMsg)
+                Throw New Exception(sMsg)
             End Try
         End Function
 
@@ -124,9 +124,9 @@ Namespace DataLayer
 
                 Return oEntityObject
             Catch ex As Exception
-                Dim sMeg As String = String.Format("CLS_Proyectos_BaseDAL.GetEntityObject: {0}", ex.Message)
-                Console.WriteLine(sMeg)
-                Throw New Exception(sMeg)
+                Dim sMsg As String = String.Format("CLS_Proyectos_BaseDAL.GetEntityObject: {0}", ex.Message)
+                Console.WriteLine(sMsg)
+                Throw New Exception(sMsg)
             End Try
         End Function
 
@@ -177,11 +177,9 @@ Namespace DataLayer
                     Throw New Exception("No recibí el parámetro correcto.")
                 End If
             Catch ex As Exception
-                Dim sMeg As String = String.Format("CLS_Proyectos_BaseDAL.Insert: {0}", ex.Message)
-                Console.WriteLine(sMeg)
-                ' Only the message is kept, prefixed with class and method, and the original
-                ' exception type and stack are dropped.
-                Throw New Exception(sMeg)
+                Dim sMsg As String = String.Format("CLS_Proyectos_BaseDAL.Insert: {0}", ex.Message)
+                Console.WriteLine(sMsg)
+                Throw New Exception(sMsg)
             End Try
         End Function
 
@@ -226,9 +224,9 @@ Namespace DataLayer
                     Throw New Exception("No recibí el parámetro correcto.")
                 End If
             Catch ex As Exception
-                Dim sMeg As String = String.Format("CLS_Proyectos_BaseDAL.Update: {0}", ex.Message)
-                Console.WriteLine(sMeg)
-                Throw New Exception(sMeg)
+                Dim sMsg As String = String.Format("CLS_Proyectos_BaseDAL.Update: {0}", ex.Message)
+                Console.WriteLine(sMsg)
+                Throw New Exception(sMsg)
             End Try
         End Function
 
@@ -251,8 +249,6 @@ Namespace DataLayer
             Try
                 Dim oBl As New LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer.CLS_Book
                 Dim ebook As eBook.EntityObjects.CLS_BookInfo = oBl.GetBook(BookName)
-                ' When the book is not found the function returns Nothing, which the Integer
-                ' result turns into 0.
                 If ebook IsNot Nothing AndAlso ebook.Id > 0 Then
                     Dim oBlHelp As New LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer.CLS_HELP
                     Dim oTabEstInfo As New MINETRA.CoreFoundation.eBook.EntityObjects.CLS_TabEstInfo
@@ -342,9 +338,9 @@ Namespace DataLayer
                 Dim dt = SqlHelper.ExecuteDatatable(strQuery.ToString(), ConnectionString)
                 Return dt
             Catch ex As Exception
-                Dim sMeg As String = String.Format("CLS_Proyectos_BaseDAL.GetDemoProjectsList: {0}", ex.Message)
-                Console.WriteLine(sMeg)
-                Throw New Exception(sMeg)
+                Dim sMsg As String = String.Format("CLS_Proyectos_BaseDAL.GetDemoProjectsList: {0}", ex.Message)
+                Console.WriteLine(sMsg)
+                Throw New Exception(sMsg)
             End Try
         End Function
 
@@ -390,7 +386,7 @@ Namespace DataLayer
                 If dt IsNot Nothing AndAlso dt.Rows.Count > 0 Then
                     Dim ListOflines As New List(Of CLS_Proyectos_BaseDETInfo)
                     For Each item As DataRow In dt.Rows
-                        ListOflines.Add(GetDetalEntityObject(item))
+                        ListOflines.Add(GetDetalleEntityObject(item))
                     Next
                     Return ListOflines
                 End If
@@ -400,7 +396,7 @@ Namespace DataLayer
             Return Nothing
         End Function
 
-        Public Function GetDetalEntityObject(Row As DataRow) As CLS_Proyectos_BaseDETInfo
+        Public Function GetDetalleEntityObject(Row As DataRow) As CLS_Proyectos_BaseDETInfo
             Try
                 Dim oEntityObject As New CLS_Proyectos_BaseDETInfo
 

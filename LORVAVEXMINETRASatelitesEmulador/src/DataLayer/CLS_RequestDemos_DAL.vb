@@ -361,8 +361,8 @@ Namespace DataLayer
                     End If
 
                     'Monta la ruta de trabajo verificando si tiene o no  \
-                    Dim PathArray As String = Mid(RequestDemos_Info.RutaMinetra, RequestDemos_Info.RutaMinetra.Length, 1)
-                    If PathArray <> "\" Then RequestDemos_Info.RutaMinetra = RequestDemos_Info.RutaMinetra & "\"
+                    Dim LastChar As String = Mid(RequestDemos_Info.RutaMinetra, RequestDemos_Info.RutaMinetra.Length, 1)
+                    If LastChar <> "\" Then RequestDemos_Info.RutaMinetra = RequestDemos_Info.RutaMinetra & "\"
 
                     PROCNASA.GLOBAL.CONFIG = New PROCNASA.BusinessLayer.CLS_Config99("Lorvavex", RequestDemos_Info.RutaMinetra)
                     PROCNASA.GLOBAL.CONFIG.Read()

@@ -17,9 +17,6 @@ Public Class CLS_Config_EmuladorInfo
 
     Public Property DBPassword As String
 
-    ''' <summary>
-    ''' Double, so a fractional number of days can be held.
-    ''' </summary>
     Public Property DiasNotificacion As Double
 
     Public Property Domain As String

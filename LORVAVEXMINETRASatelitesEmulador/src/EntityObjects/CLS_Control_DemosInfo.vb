@@ -16,9 +16,6 @@ Public Class CLS_Control_DemosInfo
     Public Property Demo_DB_Server As String
     Public Property Demo_DB_User As String
 
-    ''' <summary>
-    ''' Date values carry a time of day as well as the day.
-    ''' </summary>
     Public Property FechaCreacion As Date
     ''' <summary>
     ''' The shortened spelling is shared with its column name; keep the two in step when renaming.
@@ -37,9 +34,6 @@ Public Class CLS_Control_DemosInfo
     Public Property DB_Password_Dem As String
 
     Public Property Licencia As String
-    ''' <summary>
-    ''' Boolean fields start as False and Integer fields as 0 on a new instance.
-    ''' </summary>
     Public Property Generado As Boolean
     Public Property ClavedelProyect As String
     Public Property RutaMinetra As String

@@ -104,8 +104,6 @@ Namespace SimuladorWS
         
         <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/HelloWorld", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
         Public Function HelloWorld() As String
-            ' HelloWorld takes no parameters, so it sends an empty argument array. Element 0 of
-            ' the result array holds the return value.
             Dim results() As Object = Me.Invoke("HelloWorld", New Object(-1) {})
             Return CType(results(0),String)
         End Function
@@ -166,7 +164,6 @@ Namespace SimuladorWS
         <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/RequestDemo", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped), _
          System.Web.Services.Protocols.SoapHeaderAttribute("AuthHeaderValue")>  _
         Public Function RequestDemo(ByVal Demo As CLS_Control_DemosInfo) As Integer
-            ' Option Strict Off lets CType convert the returned value to Integer.
             Dim results() As Object = Me.Invoke("RequestDemo", New Object() {Demo})
             Return CType(results(0),Integer)
         End Function
@@ -192,8 +189,6 @@ Namespace SimuladorWS
         <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetDemos", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped), _
          System.Web.Services.Protocols.SoapHeaderAttribute("AuthHeaderValue")>  _
         Public Function GetDemos(ByVal License As String) As CLS_Control_DemosInfo()
-            ' License is sent as the single argument. Element 0 is cast to an array of
-            ' CLS_Control_DemosInfo.
             Dim results() As Object = Me.Invoke("GetDemos", New Object() {License})
             Return CType(results(0),CLS_Control_DemosInfo())
         End Function
@@ -318,10 +313,6 @@ Namespace SimuladorWS
         
         Private demo_DB_UserField As String
         
-        ''' <summary>
-        ''' Date is a value type, so a date the response leaves out stays at Date.MinValue rather
-        ''' than becoming Nothing.
-        ''' </summary>
         Private fechaCreacionField As Date
         
         Private fechaVencimientField As Date

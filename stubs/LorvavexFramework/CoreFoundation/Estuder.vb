@@ -139,7 +139,7 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.Estuder.BusinessLayer
 
         Public Sub RibbonRemoveMissingItems(groupId As Integer, captions As List(Of String))
             Using conn = Open()
-                For Each row As DataRow In eBOOK.DataLayer.BookStore.Query(conn, "SELECT Id, Description FROM dbRibbonConfiguration WHERE ParentId = @p0 AND ItemType = 2", groupId).Rows
+                For Each row As DataRow In eBOOK.DataLayer.BookStore.Query(conn, "SELECT Id, Description FROM dbRibbonConfiguration WHERE ParentId = @p0 AND ItemType = @p1", groupId, CLS_Enumeraciones.RibbonItemType.Item).Rows
                     If Not captions.Contains(CStr(row(1))) Then eBOOK.DataLayer.BookStore.Execute(conn, "DELETE FROM dbRibbonConfiguration WHERE Id = @p0", row(0))
                 Next
             End Using

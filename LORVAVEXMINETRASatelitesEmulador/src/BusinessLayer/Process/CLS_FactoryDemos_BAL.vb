@@ -110,7 +110,7 @@ Public Class CLS_FactoryDemos_BAL
         End Try
     End Function
 
-    Public Function PublichApplicationTSplus(ByRef DemoInfo As CLS_Control_DemosInfo, ByVal GeneralConfig As CLS_Config_EmuladorInfo) As Boolean
+    Public Function PublishApplicationTSplus(ByRef DemoInfo As CLS_Control_DemosInfo, ByVal GeneralConfig As CLS_Config_EmuladorInfo) As Boolean
         Try
             If (String.IsNullOrWhiteSpace(DemoInfo.AccessLink)) Then
                 PublishApplication(GeneralConfig.PathTSplus, DemoInfo.RutaMinetra.TrimEnd("\"), DemoInfo.NombreProyectoD, GeneralConfig.Domain.Split(".")(0), DemoInfo.UserAD, DemoInfo.Licencia.Replace("-", ""))
@@ -147,7 +147,7 @@ Public Class CLS_FactoryDemos_BAL
         Dim FechaCreacionFile As DateTime
         Dim DiasDesdeCreacionFile As Integer
         Dim SqlConnectionString As String
-        Dim SQlDatDirectory As String
+        Dim SqlDataDirectory As String
         Dim TableToRestore As DataTable
 
         Try
@@ -206,19 +206,19 @@ Public Class CLS_FactoryDemos_BAL
                     End If
 
                     SqlConnectionString = SqlHelper.BuildSQLConnectionString(DemoInfo.Demo_DB_Server, DemoInfo.Demo_DB_User, DemoInfo.Demo_DB_Pass, "master")
-                    SQlDatDirectory = SqlHelper.GetSQLDataDirectory(SqlConnectionString)
+                    SqlDataDirectory = SqlHelper.GetSQLDataDirectory(SqlConnectionString)
 
                     SendMessage.Invoke("Restaurando DB Password...")
                     TableToRestore = SqlHelper.InfoBackUpToRestore(DemoInfo.DB_Password_Bas, SqlConnectionString)
-                    SqlHelper.RestoreDatabase(DemoInfo.DB_Password_Dem, DemoInfo.DB_Password_Bas, SQlDatDirectory, TableToRestore, SqlConnectionString)
+                    SqlHelper.RestoreDatabase(DemoInfo.DB_Password_Dem, DemoInfo.DB_Password_Bas, SqlDataDirectory, TableToRestore, SqlConnectionString)
 
                     SendMessage.Invoke("Restaurando DB Estuder...")
                     TableToRestore = SqlHelper.InfoBackUpToRestore(DemoInfo.DB_Estuder_Base, SqlConnectionString)
-                    SqlHelper.RestoreDatabase(DemoInfo.DB_Estuder_Demo, DemoInfo.DB_Estuder_Base, SQlDatDirectory, TableToRestore, SqlConnectionString)
+                    SqlHelper.RestoreDatabase(DemoInfo.DB_Estuder_Demo, DemoInfo.DB_Estuder_Base, SqlDataDirectory, TableToRestore, SqlConnectionString)
 
                     SendMessage.Invoke("Restaurando DB Ebook...")
                     TableToRestore = SqlHelper.InfoBackUpToRestore(DemoInfo.DB_Ebook_Base, SqlConnectionString)
-                    SqlHelper.RestoreDatabase(DemoInfo.DB_Ebook_Demo, DemoInfo.DB_Ebook_Base, SQlDatDirectory, TableToRestore, SqlConnectionString)
+                    SqlHelper.RestoreDatabase(DemoInfo.DB_Ebook_Demo, DemoInfo.DB_Ebook_Base, SqlDataDirectory, TableToRestore, SqlConnectionString)
 
                     SendMessage.Invoke("Restauración completa...")
                     DemoDAL.Loaddataset()
@@ -303,11 +303,11 @@ Public Class CLS_FactoryDemos_BAL
             Sb.AppendLine("hide=no")
             Sb.AppendLine("all_users=no")
             Sb.AppendLine("folder=")
-            IO.File.AppendAllLines(PathAppControl, Sb.ToString.TrimEnd.TrimEnd.Split(vbNullChar), System.Text.Encoding.GetEncoding("UTF-16"))
+            IO.File.AppendAllLines(PathAppControl, Sb.ToString.TrimEnd.Split(vbNullChar), System.Text.Encoding.GetEncoding("UTF-16"))
         Catch ex As Exception
             Try
                 IO.File.WriteAllLines(PathAppControl, CurrentArray, System.Text.Encoding.GetEncoding("UTF-16"))
-            Catch ex_2 As Exception
+            Catch
             End Try
             Throw ex
         End Try
@@ -318,7 +318,6 @@ Public Class CLS_FactoryDemos_BAL
         Dim PathAppControl As String = IO.Path.Combine(PathTSplus, "AppControl.ini")
         Dim PathAppControlBak As String = IO.Path.Combine(PathTSplus, "AppControl_delete_bak.ini")
         Dim linestoHide As Integer = 12
-        Dim HiddenLinesCounter As Integer = 0
         Dim linecounter As Integer = 1
         Dim isProcessing As Boolean = False
         Dim listedStrings = New List(Of String)()
@@ -557,7 +556,7 @@ Public Class CLS_FactoryDemos_BAL
             FactoryDemosBAL.RestoreDatabases(Demoinfo, MessageProgress)
 
             MessageProgress.Invoke("Publicando aplicación...")
-            FactoryDemosBAL.PublichApplicationTSplus(Demoinfo, ConfigEmuladorInfo)
+            FactoryDemosBAL.PublishApplicationTSplus(Demoinfo, ConfigEmuladorInfo)
 
             MessageProgress.Invoke("Generando url de acceso...")
             FactoryDemosBAL.GenerateUrl(Demoinfo, ConfigEmuladorInfo)

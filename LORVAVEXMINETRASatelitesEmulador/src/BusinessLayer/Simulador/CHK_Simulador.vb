@@ -56,7 +56,6 @@ Namespace BusinessLayer.Simulador
                 ''Primero hay que verificar los Ayudas(Help) ANTES DE LOS CAMPOS!!
                 Helps()
 
-                ' Runs after Helps, as required by the comment above.
                 CreateSubSet()
                 Call VerifyDefaultViews()
 
@@ -139,7 +138,6 @@ Namespace BusinessLayer.Simulador
 
         Private Sub VerifyEmuladorMenu()
 
-            Dim OptionName As String
             Try
                 Dim MenuInfo As New CLS_MenuInfo
                 With MenuInfo
@@ -153,15 +151,11 @@ Namespace BusinessLayer.Simulador
                 'Buscar los menus existentes
                 Dim Menus As List(Of CLS_MenuInfo) = MenuBAL.FindBy(MenuInfo)
 
-                Dim ReportBAL As New CLS_ReportBAL
-                Dim BookBAL As New CLS_Book
-                Dim SubsetBAL As New CLS_SubSet
                 Dim BooksConfigBAL As New CLS_IntegradorConfigBAL
                 Dim rp As CLS_IntegradorConfigInfo = BooksConfigBAL.GetEntityObject("eIntegradorEmployee")
 
                 'Crear el menú principal
-                OptionName = m_AssemblyName
-                Dim MenuParentId As Integer = CreateMenuItem(MenuBAL, Menus, 0, OptionName, "", OptionName)
+                Dim MenuParentId As Integer = CreateMenuItem(MenuBAL, Menus, 0, m_AssemblyName, "", m_AssemblyName)
 
                 ''Crear los procesos de Control de Demos Opciones Demo
                 Dim ControlDemosBAL As New CLS_Control_DemosBAL
@@ -171,19 +165,17 @@ Namespace BusinessLayer.Simulador
 
                 ' The lookup matches by caption alone, not by parent. An existing "Operación" or
                 ' "Diaria" anywhere in Menus is reused whatever its parent is.
-                Dim ParentOperacion As Integer = CreateMenuItem(MenuBAL, Menus, MenuParentId, "Operación", "", OptionName)
-                Dim ParentDiaria As Integer = CreateMenuItem(MenuBAL, Menus, ParentOperacion, "Diaria", "", OptionName)
-                ' Passing m_DefaultEmuladorExe (a String) selects the AssemblyPath/Parameters
-                ' overload. The parameter string is passed on unchanged.
+                Dim ParentOperacion As Integer = CreateMenuItem(MenuBAL, Menus, MenuParentId, "Operación", "", m_AssemblyName)
+                Dim ParentDiaria As Integer = CreateMenuItem(MenuBAL, Menus, ParentOperacion, "Diaria", "", m_AssemblyName)
                 Dim ProyectosDemo As Integer = CreateMenuOption(MenuBAL, Menus, ParentDiaria, "Proyectos Demo", "", _
                                            "EXE", m_DefaultEmuladorExe, _
                                            "&USR &PASS SNA", _
-                                           CLS_Image.ConvertImageToByteArray(My.Resources.Demos, Drawing.Imaging.ImageFormat.Png), "", OptionName)
+                                           CLS_Image.ConvertImageToByteArray(My.Resources.Demos, Drawing.Imaging.ImageFormat.Png), "", m_AssemblyName)
 
 
-                Dim ParentProcesos As Integer = CreateMenuItem(MenuBAL, Menus, MenuParentId, "Procesos", "", OptionName)
+                Dim ParentProcesos As Integer = CreateMenuItem(MenuBAL, Menus, MenuParentId, "Procesos", "", m_AssemblyName)
                 ' This option has no icon.
-                CreateMenuOption(MenuBAL, Menus, ParentProcesos, "Verificación de tablas", "", "EXE", m_DefaultEmuladorExe, "&USR &PASS CHK", Nothing, "", OptionName)
+                CreateMenuOption(MenuBAL, Menus, ParentProcesos, "Verificación de tablas", "", "EXE", m_DefaultEmuladorExe, "&USR &PASS CHK", Nothing, "", m_AssemblyName)
             Catch ex As Exception
                 Throw New Exception(ex.Message)
             End Try
@@ -207,8 +199,8 @@ Namespace BusinessLayer.Simulador
         End Sub
 
         Private Sub CreateTemplate()
-            Dim ProyectosBase As New CLS_Control_DemosBAL
-            ProyectosBase.CreateTemplateMail()
+            Dim ControlDemosBAL As New CLS_Control_DemosBAL
+            ControlDemosBAL.CreateTemplateMail()
         End Sub
 
         Private Sub CreateReports()
@@ -249,7 +241,7 @@ Namespace BusinessLayer.Simulador
             Try
                 Dim RibbonGroupId As Integer
                 Dim ParentId As Integer
-                Dim MenuOptions As New List(Of String)
+                Dim MenuOptions As List(Of String)
                 Dim RibbonConfigurationBAL As New CLS_RibbonConfiguration
 
                 ' Agregar conjunto
@@ -364,9 +356,7 @@ Namespace BusinessLayer.Simulador
             ' A Menus list that is Nothing gives 0, as if the caption were absent.
             If Menus IsNot Nothing Then
                 Dim Menu As CLS_MenuInfo = Menus.Find(Function(x)
-                                                          ' The = comparison follows the file's Option Compare
-                                                          ' setting. With duplicate captions, Find returns the
-                                                          ' first one.
+                                                          ' With duplicate captions, Find returns the first one.
                                                           Return x.OptionName = OptionName
                                                       End Function)
                 If Menu IsNot Nothing Then Return Menu.Id
@@ -392,12 +382,12 @@ Namespace BusinessLayer.Simulador
                 .Descripcion = PageName
                 .ParentId = 0
                 .Order = 0
-                .ItemType = 0
+                .ItemType = CLS_Enumeraciones.RibbonItemType.Page
                 .ProgramCode = m_AssemblyName
             End With
 
-            ' The lookup filters on ProgramCode, Description and ItemType only. A group with the
-            ' same name under another page of this program matches and is reused.
+            ' The lookup filters on ProgramCode, Description and ItemType only. A page with the
+            ' same name of this program matches and is reused.
             Dim nID As Integer = RibbonFindElementId(dtRibbonConfig, RibbonConfigurationInfo)
 
 
@@ -417,7 +407,7 @@ Namespace BusinessLayer.Simulador
                 .Descripcion = GroupName
                 .ParentId = PageId
                 .Order = 0
-                .ItemType = 1
+                .ItemType = CLS_Enumeraciones.RibbonItemType.Group
                 .ProgramCode = m_AssemblyName
             End With
 
@@ -459,7 +449,7 @@ Namespace BusinessLayer.Simulador
                 With RibbonConfigurationInfo
                     .MenuOptionId = MenuOptionId
                     .Descripcion = Descripcion
-                    .ItemType = 2
+                    .ItemType = CLS_Enumeraciones.RibbonItemType.Item
                     .Order = 0
                     .ParentId = GroupId
                     .ProgramCode = m_AssemblyName

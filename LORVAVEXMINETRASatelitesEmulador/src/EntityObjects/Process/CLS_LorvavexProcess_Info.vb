@@ -31,9 +31,6 @@ Namespace EntityObjects.Process
         Public Property [MODULE]() As System.String
         Public Property NAME() As System.String
         Public Property DESCRIPTION() As System.String
-        ''' <summary>
-        ''' ISAUTO, SERVER0 and FORM are Boolean flags, so they default to False until they are set.
-        ''' </summary>
         Public Property ISAUTO() As System.Boolean
         Public Property SERVER0() As System.Boolean
         Public Property FORM() As System.Boolean

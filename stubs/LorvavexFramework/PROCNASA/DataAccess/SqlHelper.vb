@@ -402,7 +402,7 @@ Namespace LORVAVEX.PROCNASA.DataAccess
 
             ' An expression or condition: up to the next statement-start keyword, ";" (or "," if asked) at depth 0.
             Private Function ScanExpr(stopComma As Boolean) As List(Of Tok)
-                Dim st = P, depth = 0, cs = 0
+                Dim st = P, depth = 0, caseDepth = 0
                 While P < T.Count
                     Dim x = T(P)
                     If x.IsOp("(") Then
@@ -411,10 +411,10 @@ Namespace LORVAVEX.PROCNASA.DataAccess
                         If depth = 0 Then Exit While
                         depth -= 1
                     ElseIf x.IsWord("CASE") Then
-                        cs += 1
-                    ElseIf x.IsWord("END") AndAlso cs > 0 Then
-                        cs -= 1
-                    ElseIf depth = 0 AndAlso cs = 0 AndAlso (x.IsOp(";") OrElse (stopComma AndAlso x.IsOp(",")) OrElse (x.Kind = TK.Word AndAlso StartKw.Contains(x.Up))) Then
+                        caseDepth += 1
+                    ElseIf x.IsWord("END") AndAlso caseDepth > 0 Then
+                        caseDepth -= 1
+                    ElseIf depth = 0 AndAlso caseDepth = 0 AndAlso (x.IsOp(";") OrElse (stopComma AndAlso x.IsOp(",")) OrElse (x.Kind = TK.Word AndAlso StartKw.Contains(x.Up))) Then
                         Exit While
                     End If
                     P += 1
@@ -425,7 +425,7 @@ Namespace LORVAVEX.PROCNASA.DataAccess
             ' A plain SQL statement: up to ";" or the next statement-start keyword at depth 0, except
             ' UPDATE ... SET, INSERT ... SELECT, UNION [ALL] SELECT and anything inside CASE ... END.
             Private Function ScanPlain() As List(Of Tok)
-                Dim st = P, verb = T(P).Up, depth = 0, cs = 0, setSeen = False, selSeen = False, valuesSeen = False
+                Dim st = P, verb = T(P).Up, depth = 0, caseDepth = 0, setSeen = False, selSeen = False, valuesSeen = False
                 P += 1
                 While P < T.Count
                     Dim x = T(P), prev = T(P - 1).Up
@@ -434,14 +434,14 @@ Namespace LORVAVEX.PROCNASA.DataAccess
                     ElseIf x.IsOp(")") Then
                         depth -= 1
                     ElseIf x.IsWord("CASE") Then
-                        cs += 1
-                    ElseIf x.IsWord("END") AndAlso cs > 0 Then
-                        cs -= 1
+                        caseDepth += 1
+                    ElseIf x.IsWord("END") AndAlso caseDepth > 0 Then
+                        caseDepth -= 1
                     ElseIf x.IsWord("VALUES") Then
                         valuesSeen = True
                     ElseIf depth = 0 AndAlso x.IsOp(";") Then
                         Exit While
-                    ElseIf depth = 0 AndAlso cs = 0 AndAlso x.Kind = TK.Word AndAlso StartKw.Contains(x.Up) Then
+                    ElseIf depth = 0 AndAlso caseDepth = 0 AndAlso x.Kind = TK.Word AndAlso StartKw.Contains(x.Up) Then
                         If x.Up = "SET" AndAlso verb = "UPDATE" AndAlso Not setSeen Then
                             setSeen = True
                         ElseIf x.Up = "SELECT" AndAlso (prev = "UNION" OrElse prev = "ALL" OrElse (verb = "CREATE" AndAlso prev = "AS") OrElse
